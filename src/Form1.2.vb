@@ -4,7 +4,7 @@ Imports Microsoft.Office.Interop
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public conns As String
+    Public conns As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & My.Computer.FileSystem.SpecialDirectories.MyDocuments.ToString() & "\dorviza\dorviza.mdb;Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
     Public Password As String
     Public sender As String
 
@@ -15,7 +15,7 @@ Partial Public Class Form1
     Dim workbook As Microsoft.Office.Interop.Excel.Workbook
 
 
-    Public Mobile() As String
+    Public Mobile(4) As String
     Public Administration, Grade As String
 
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
@@ -215,6 +215,7 @@ Partial Public Class Form1
 
 
         'Open Excel file In code
+        APP = CreateObject("Excel.Application")
         workbook = APP.Workbooks.Open(TextBox2.Text)
 
         'Specofy sheet by name

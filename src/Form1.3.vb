@@ -392,7 +392,7 @@ Partial Public Class Form1
     'SendMessages
     'Sending Messages Function
     Public Function SendMessage(ByVal username As String, ByVal password As String, ByVal msg As String, ByVal sender As String, ByVal numbers As String) As String
-        Dim Request As HttpWebRequest = Net.HttpWebRequest.Create("https://arsail.com/api/sendsms.php")
+        Dim Request As HttpWebRequest = Net.HttpWebRequest.Create(My.Settings.SmsGateway & "sendsms.php")
 
         Request.Method = "POST"
         Request.ContentType = "application/x-www-form-urlencoded"
@@ -418,7 +418,7 @@ Partial Public Class Form1
         'Write the Data for V
         If strResponse = "100" Then
 
-            Dim Request1 As HttpWebRequest = Net.HttpWebRequest.Create("http://dorviza.example/dorviza_desktop.php")
+            Dim Request1 As HttpWebRequest = Net.HttpWebRequest.Create(My.Settings.ProgramSite & "dorviza_desktop.php")
 
             Request1.Method = "POST"
             Request1.ContentType = "application/x-www-form-urlencoded"
@@ -462,7 +462,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub GetBalance(ByVal username As String, ByVal password As String)
         Dim Times As Integer = 0
-        Dim Request As HttpWebRequest = Net.HttpWebRequest.Create("https://arsail.com/api/getbalance.php")
+        Dim Request As HttpWebRequest = Net.HttpWebRequest.Create(My.Settings.SmsGateway & "getbalance.php")
 
         Request.Method = "POST"
         Request.ContentType = "application/x-www-form-urlencoded"

@@ -6,6 +6,8 @@ Imports System.Xml.XPath
 
 Partial Public Class Form1
 
+    Dim f As Integer
+
     ''' <summary>
     ''' Cascades a grade change down to the class and student lists; the students depend on the
     ''' class list, so the class list must be filled first.

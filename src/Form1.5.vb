@@ -4,8 +4,8 @@ Partial Public Class Form1
 
     Public s_name As String
     Public p As Integer
-    Public Records() As Integer
-    Public Students() As String
+    Public Records(4) As Integer
+    Public Students(4) As String
     Public School As String
     Public pagenumber As Integer
     Public reportnumber As Integer
@@ -41,7 +41,7 @@ Partial Public Class Form1
 
     Private Sub Button20_Click(sender As Object, e As EventArgs) Handles Button20.Click
         Dim request As System.Net.HttpWebRequest = System.Net.WebRequest.Create(
-          "http://dorviza.example/dorviza_desktop.php")
+          My.Settings.ProgramSite & "dorviza_desktop.php")
         request.Method = "POST"
         request.ContentType = "application/x-www-form-urlencoded"
         Dim postData As String = "type=1"

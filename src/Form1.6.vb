@@ -1,6 +1,8 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
+    Dim count As Integer
+
     ''' <summary>
     ''' Called once per printed page. The shared field p is the index of the page being drawn and
     ''' pagenumber is the index of the last page, so both are zero-based.

@@ -4,12 +4,12 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Public titel As String
-    Public id_num() As String
-    Public Grade1() As String
-    Public Classroom() As String
-    Public Status() As String
-    Public Date_() As String
-    Public sms() As String
+    Public id_num(4) As String
+    Public Grade1(4) As String
+    Public Classroom(4) As String
+    Public Status(4) As String
+    Public Date_(4) As String
+    Public sms(4) As String
 
 
     Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint

@@ -122,7 +122,7 @@ Partial Public Class Form1
         studentDataGridView.Columns(3).ReadOnly = False
 
         conn.Close()
-        Dim request As HttpWebRequest = HttpWebRequest.Create("http://updates.example/desktop.php")
+        Dim request As HttpWebRequest = HttpWebRequest.Create(My.Settings.UpdateServer & "desktop.php")
         request.Method = "POST"
         request.ContentType = "application/x-www-form-urlencoded"
         Dim postData As String = "type=2"

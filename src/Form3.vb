@@ -22,7 +22,7 @@ Public Class Form3
         Dim Writer As StreamWriter
         Dim ResponseData As String
 
-        Request = DirectCast(WebRequest.Create("http://portal.example/desktop_api.php"), HttpWebRequest)
+        Request = DirectCast(WebRequest.Create(My.Settings.Portal & "desktop_api.php"), HttpWebRequest)
 
         Request.Method = "POST"
         Request.ContentType = "application/x-www-form-urlencoded"

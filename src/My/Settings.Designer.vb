@@ -43,6 +43,38 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://arsail.com/api/")> _
+        Public ReadOnly Property SmsGateway() As String
+            Get
+                Return CType(Me("SmsGateway"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://updates.example/")> _
+        Public ReadOnly Property UpdateServer() As String
+            Get
+                Return CType(Me("UpdateServer"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://dorviza.example/")> _
+        Public ReadOnly Property ProgramSite() As String
+            Get
+                Return CType(Me("ProgramSite"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://portal.example/")> _
+        Public ReadOnly Property Portal() As String
+            Get
+                Return CType(Me("Portal"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
