@@ -54,6 +54,15 @@ Public Class App
         Return Activator.CreateInstance(GetType(Form1).Assembly.GetType("System.Data.OleDb." & name), args)
     End Function
 
+    ''' <summary>Imports a workbook of tests/data through tab 6, the old students and classes removed first unless kept.</summary>
+    Public Shared Sub Import(ByVal workbook As String, Optional ByVal keep As Boolean = False)
+        LogIn()
+        Form1.TabControl1.SelectedIndex = 6
+        Form1.CheckBox1.Checked = keep
+        Form1.TextBox2.Text = Path.Combine(TestContext.CurrentContext.TestDirectory, "data", workbook)
+        Form1.Button5.PerformClick()
+    End Sub
+
     Public Shared Function Query(ByVal sql As String, ParamArray values As Object()) As DataTable
         Dim adapter As Object = Make("OleDbDataAdapter", sql, Make("OleDbConnection", Form1.conns))
         For Each value As Object In values
