@@ -63,6 +63,27 @@ Public Class App
         Form1.Button5.PerformClick()
     End Sub
 
+    ''' <summary>Stores the SMS account through tab 4, as a user does.</summary>
+    Public Shared Sub UseAccount(ByVal user As String, ByVal password As String, ByVal sender As String)
+        LogIn()
+        Form1.TabControl1.SelectedIndex = 4
+        Form1.Button13.PerformClick()
+        Form1.TextBox3.Text = user
+        Form1.TextBox4.Text = password
+        Form1.TextBox5.Text = sender
+        Form1.Button14.PerformClick()
+    End Sub
+
+    ''' <summary>Shows a grade and class on tab 0, page 0, and checks the first rows of the grid.</summary>
+    Public Shared Sub CheckStudents(ByVal grade As String, ByVal schoolClass As String, ByVal rows As Integer)
+        Form1.TabControl1.SelectedIndex = 0
+        Form1.ComboBox1.SelectedIndex = Form1.ComboBox1.FindStringExact(grade)
+        Form1.ComboBox2.SelectedIndex = Form1.ComboBox2.FindStringExact(schoolClass)
+        For i As Integer = 0 To rows - 1
+            Form1.studentDataGridView.Rows(i).Cells(0).Value = True
+        Next
+    End Sub
+
     Public Shared Function Query(ByVal sql As String, ParamArray values As Object()) As DataTable
         Dim adapter As Object = Make("OleDbDataAdapter", sql, Make("OleDbConnection", Form1.conns))
         For Each value As Object In values
