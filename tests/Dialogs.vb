@@ -11,6 +11,7 @@ Public Module Dialogs
     Private ReadOnly Replies As New Queue(Of Object)
     Private WithEvents Ticker As Timer
     Private previewTicks As Integer
+    Private ReadOnly Answered As New HashSet(Of Form)
 
     Public Sub Expect(ParamArray answers As Object())
         Texts.Clear()
@@ -28,24 +29,41 @@ Public Module Dialogs
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Controls(c)))
     End Function
 
+    ' Each dialog is answered once, after the tick: an answer may paint (and print) and open another dialog.
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
-        For Each form As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-            If form.Visible AndAlso form.Modal Then Answer(form)
+        Answered.RemoveWhere(Function(f) Not f.Visible)
+        Dim open As Form() = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.Modal AndAlso Not Answered.Contains(f)).ToArray()
+        For Each form As Form In open
+            If form.GetType().Name = "PrintPreviewDialog" Then
+                previewTicks = If(open.Length = 1, previewTicks + 1, 0)
+                If previewTicks < 15 Then Continue For
+                previewTicks = 0
+                Texts.Add("preview")
+            End If
+            Answered.Add(form)
+            form.BeginInvoke(New MethodInvoker(Sub() Answer(form)))
         Next
     End Sub
 
     Private Sub Answer(ByVal form As Form)
-        If TypeOf form Is PrintPreviewDialog Then
-            previewTicks += 1
-            If previewTicks < 15 Then Return
-            previewTicks = 0
-            Texts.Add("preview")
+        Try
+            Reply(form)
+        Finally
+            Answered.Remove(form)
+        End Try
+    End Sub
+
+    Private Sub Reply(ByVal form As Form)
+        If form.GetType().Name = "PrintPreviewDialog" Then
             form.Close()
             Return
         End If
         Dim box As TextBox = Controls(form).OfType(Of TextBox)().FirstOrDefault()
         Texts.Add(String.Join(" | ", form.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(form))).Concat(Controls(form).OfType(Of Label)().Select(Function(l) l.Text)).Where(Function(t) t <> "")))
-        If box IsNot Nothing Then
+        If Controls(form).OfType(Of ComboBox)().Any() Then
+            ' The printer dialog that PrintDocument1_BeginPrint opens: the code goes on whatever it answers.
+            form.DialogResult = DialogResult.Cancel
+        ElseIf box IsNot Nothing Then
             box.Text = If(Replies.Count > 0, CStr(Replies.Dequeue()), "")
             form.DialogResult = DialogResult.OK
         ElseIf Controls(form).OfType(Of Button)().Count() = 2 Then

@@ -1,0 +1,44 @@
+' Stand-in for the print preview dialog off Windows. Mono's PrintPreviewControl builds its pages
+' while it paints, so a dialog opened by the printing (PrintDocument1_BeginPrint opens the printer
+' dialog from the second print on) paints it again and the preview breaks. This one builds the
+' pages once, before it shows them; its print button sends the document on to the printer.
+Imports System.Drawing
+Imports System.Drawing.Printing
+
+Namespace Global.System.Windows.Forms
+
+    Public Class PrintPreviewDialog
+        Inherits Form
+
+        Public Property Document As PrintDocument
+        Private ReadOnly Pages As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True, .BackColor = Color.Gray}
+
+        Public Sub New()
+            Dim print As New Button With {.Text = "طباعة", .Dock = DockStyle.Top}
+            Dim close As New Button With {.Text = "إغلاق", .Dock = DockStyle.Top, .DialogResult = DialogResult.Cancel}
+            AddHandler print.Click, Sub() Document.Print()
+            Controls.Add(Pages)
+            Controls.Add(close)
+            Controls.Add(print)
+            CancelButton = close
+            Size = New Size(900, 700)
+            StartPosition = FormStartPosition.CenterScreen
+        End Sub
+
+        Public Shadows Function ShowDialog() As DialogResult
+            Dim printing As PrintController = Document.PrintController
+            Dim preview As New PreviewPrintController
+            Document.PrintController = preview
+            Try
+                Document.Print()
+            Finally
+                Document.PrintController = printing
+            End Try
+            Pages.Controls.Clear()
+            For Each page As PreviewPageInfo In preview.GetPreviewPageInfo()
+                Pages.Controls.Add(New PictureBox With {.Image = page.Image, .Size = New Size(page.PhysicalSize.Width \ 2, page.PhysicalSize.Height \ 2), .SizeMode = PictureBoxSizeMode.Zoom, .BackColor = Color.White})
+            Next
+            Return MyBase.ShowDialog()
+        End Function
+    End Class
+End Namespace
