@@ -116,6 +116,7 @@ Public Class ServersOfTheProgram
         Dim other As New Form1
         other.Show()
         Assert.That(other.Panel1.Visible)
+        Assert.That(other.GetChildAtPoint(other.Panel1.Location + New Drawing.Size(5, 5)), [Is].SameAs(other.Panel1))
         other.Button19.PerformClick()
         Assert.That(other.Panel1.Visible, [Is].False)
         other.Hide()
