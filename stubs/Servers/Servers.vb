@@ -54,7 +54,7 @@ Module Servers
     End Sub
 
     Sub Record(ByVal file As String, ByVal ParamArray fields As String())
-        System.IO.File.AppendAllText(Path.Combine(OutDir, file), String.Join(vbTab, fields) & vbLf, Encoding.UTF8)
+        System.IO.File.AppendAllText(Path.Combine(OutDir, file), String.Join(vbTab, fields) & vbLf, New UTF8Encoding(False))
     End Sub
 
     Function Handle(ByVal page As String, ByVal form As NameValueCollection) As String
