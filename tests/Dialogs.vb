@@ -3,14 +3,13 @@ Imports System.Reflection
 ''' <summary>
 ''' Answers the modal dialogs the program opens and keeps their text: a message box with Yes and No
 ''' takes the next queued DialogResult, an input box the next queued String, a plain message box is
-''' acknowledged, a print preview is closed once it has rendered. A WinForms Timer fires inside the
+''' acknowledged, a print preview (its pages built before it shows) is closed. A WinForms Timer fires inside the
 ''' modal loop, so it finds the open dialog there.
 ''' </summary>
 Public Module Dialogs
     Public ReadOnly Texts As New List(Of String)
     Private ReadOnly Replies As New Queue(Of Object)
     Private WithEvents Ticker As Timer
-    Private previewTicks As Integer
     Private ReadOnly Answered As New HashSet(Of Form)
 
     Public Sub Expect(ParamArray answers As Object())
@@ -34,12 +33,6 @@ Public Module Dialogs
         Answered.RemoveWhere(Function(f) Not f.Visible)
         Dim open As Form() = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.Modal AndAlso Not Answered.Contains(f)).ToArray()
         For Each form As Form In open
-            If form.GetType().Name = "PrintPreviewDialog" Then
-                previewTicks = If(open.Length = 1, previewTicks + 1, 0)
-                If previewTicks < 15 Then Continue For
-                previewTicks = 0
-                Texts.Add("preview")
-            End If
             Answered.Add(form)
             form.BeginInvoke(New MethodInvoker(Sub() Answer(form)))
         Next
@@ -55,6 +48,7 @@ Public Module Dialogs
 
     Private Sub Reply(ByVal form As Form)
         If form.GetType().Name = "PrintPreviewDialog" Then
+            Texts.Add("preview")
             form.Close()
             Return
         End If
