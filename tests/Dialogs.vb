@@ -3,17 +3,19 @@ Imports System.Reflection
 ''' <summary>
 ''' Answers the modal dialogs the program opens and keeps their text: a message box with Yes and No
 ''' takes the next queued DialogResult, an input box the next queued String, a plain message box is
-''' acknowledged, a print preview (its pages built before it shows) is closed. A WinForms Timer fires inside the
-''' modal loop, so it finds the open dialog there.
+''' acknowledged, a print preview (its pages built before it shows) is closed, its page images kept.
+''' A WinForms Timer fires inside the modal loop, so it finds the open dialog there.
 ''' </summary>
 Public Module Dialogs
     Public ReadOnly Texts As New List(Of String)
+    Public ReadOnly Previews As New List(Of Image)
     Private ReadOnly Replies As New Queue(Of Object)
     Private WithEvents Ticker As Timer
     Private ReadOnly Answered As New HashSet(Of Form)
 
     Public Sub Expect(ParamArray answers As Object())
         Texts.Clear()
+        Previews.Clear()
         Replies.Clear()
         For Each answer As Object In answers
             Replies.Enqueue(answer)
@@ -49,6 +51,7 @@ Public Module Dialogs
     Private Sub Reply(ByVal form As Form)
         If form.GetType().Name = "PrintPreviewDialog" Then
             Texts.Add("preview")
+            Previews.AddRange(Controls(form).OfType(Of PictureBox)().Select(Function(p) p.Image))
             form.Close()
             Return
         End If

@@ -32,6 +32,7 @@ Public Class PrintReports
 
     <Test>
     Public Sub TheClassFollowUpSheetPuts27NamesOnALandscapePage()
+        ' Its row numbers and names are drawn right of x = 827, past the width of an upright sheet.
         For i As Integer = 1 To 25
             App.Execute("INSERT INTO student (id, sname, Grade, class, Mobile) VALUES (?, ?, ?, ?, ?)", CStr(1300000000 + i), "طالبة " & i, "الثاني الابتدائي", "1", "")
         Next
@@ -41,6 +42,9 @@ Public Class PrintReports
         AssertHeader(1)
         Assert.That(App.Form1.PrintDocument1.DefaultPageSettings.Landscape)
         Assert.That(App.Form1.s_name, [Is].EqualTo("ه"))
+        Dim sheet As Bitmap = Dialogs.Previews.Single()
+        Assert.That(sheet.Width, [Is].GreaterThan(sheet.Height))
+        Assert.That(Enumerable.Range(828, sheet.Width - 828).Any(Function(x) Enumerable.Range(0, sheet.Height).Any(Function(y) sheet.GetPixel(x, y).GetBrightness() < 0.5F)))
 
         App.Execute("INSERT INTO student (id, sname, Grade, class, Mobile) VALUES (?, ?, ?, ?, ?)", "1300000099", "طالبة 28", "الثاني الابتدائي", "1", "")
         pages = 0
