@@ -373,9 +373,9 @@ Partial Public Class Form1
         ProgressBar1.Visible = True
 
         i = 5
-        ' This uses the same end test as the counting pass. The row processed is i, while the test
-        ' looks at i + 1.
-        Do Until Val(worksheet.Cells(i + 1, 6).Value) = 0
+        ' This uses the same end test as the counting pass, after the grade lookup and the class of
+        ' row i, so the last data row gets its own grade and class before the loop ends.
+        Do
 
             StudentMatch = False
 
@@ -459,6 +459,8 @@ Partial Public Class Form1
 
             End If
 
+            If Val(worksheet.Cells(i + 1, 6).Value) = 0 Then Exit Do
+
             ' Column layout of sheet2: 2 is mobile, 3 is class, 4 is grade code, 5 is name and 6
             ' is id. Data starts at row 5.
             StuID = worksheet.Cells(i, 6).Value
@@ -487,10 +489,9 @@ Partial Public Class Form1
             i = i + 1
         Loop
 
-        ' The loop stops one row early because its test reads row i+1, so the last data row is
-        ' inserted here. The grade lookup is not rerun, so StuGrade keeps ss from the last row
-        ' seen in the loop. Example: with data in rows 5 to 8 and row 9 empty, the loop handles
-        ' rows 5, 6 and 7, and row 8 is added here.
+        ' The loop stops at the last data row once its grade is looked up and its class saved, so
+        ' that row is inserted here. Example: with data in rows 5 to 8 and row 9 empty, the loop
+        ' inserts rows 5, 6 and 7, and row 8 is added here.
         StuID = worksheet.Cells(i, 6).Value
         StuName = worksheet.Cells(i, 5).Value
         StuGrade = GradesName(ss)

@@ -79,18 +79,21 @@ Partial Public Class Form1
                 If MessageBox.Show("يبدو أن عملية ارسال الرسائل لن تتم ... هل تود اكمال الحفظ", "تحذير ", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                 Else
                     ProgressBar2.Visible = False
+                    accd.Close()
                     Exit Sub
                 End If
             Case "102"
                 If MessageBox.Show("يبدو أن عملية ارسال الرسائل لن تتم ... هل تود اكمال الحفظ", "تحذير ", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                 Else
                     ProgressBar2.Visible = False
+                    accd.Close()
                     Exit Sub
                 End If
             Case "103"
                 If MessageBox.Show("يبدو أن عملية ارسال الرسائل لن تتم ... هل تود اكمال الحفظ", "تحذير ", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                 Else
                     ProgressBar2.Visible = False
+                    accd.Close()
                     Exit Sub
                 End If
         End Select
@@ -392,51 +395,59 @@ Partial Public Class Form1
     'SendMessages
     'Sending Messages Function
     Public Function SendMessage(ByVal username As String, ByVal password As String, ByVal msg As String, ByVal sender As String, ByVal numbers As String) As String
-        Dim Request As HttpWebRequest = Net.HttpWebRequest.Create(My.Settings.SmsGateway & "sendsms.php")
+        Try
+            Dim Request As HttpWebRequest = Net.HttpWebRequest.Create(My.Settings.SmsGateway & "sendsms.php")
 
-        Request.Method = "POST"
-        Request.ContentType = "application/x-www-form-urlencoded"
+            Request.Method = "POST"
+            Request.ContentType = "application/x-www-form-urlencoded"
 
-        ' Only the message is percent-escaped. Username, password, numbers and sender go in raw,
-        ' so an "&", "=" or "+" in them changes how the form body is split.
-        Dim PostData As String = "username=" & username & "&password=" & password & "&message=" & System.Uri.EscapeDataString(msg) & "&numbers=" & numbers & "&sender=" & sender & "&unicode=ar&applicationType=24"
-        ' The length in characters equals the length in bytes only because the writer below uses
-        ' ASCII, which writes one byte per character.
-        Request.ContentLength = PostData.Length
+            ' Username, password, message and sender are percent-escaped, so an "&", "=" or "+" in
+            ' them cannot change how the form body is split. Numbers go in raw.
+            Dim PostData As String = "username=" & System.Uri.EscapeDataString(username) & "&password=" & System.Uri.EscapeDataString(password) & "&message=" & System.Uri.EscapeDataString(msg) & "&numbers=" & numbers & "&sender=" & System.Uri.EscapeDataString(sender) & "&unicode=ar&applicationType=24"
+            ' The length in characters equals the length in bytes only because the writer below uses
+            ' ASCII, which writes one byte per character.
+            Request.ContentLength = PostData.Length
 
-        Dim stOut As New StreamWriter(Request.GetRequestStream(), System.Text.Encoding.ASCII)
-        stOut.Write(PostData)
-        stOut.Close()
+            Dim stOut As New StreamWriter(Request.GetRequestStream(), System.Text.Encoding.ASCII)
+            stOut.Write(PostData)
+            stOut.Close()
 
-        Dim stIn As New StreamReader(Request.GetResponse().GetResponseStream())
+            Dim stIn As New StreamReader(Request.GetResponse().GetResponseStream())
 
-        ' This local variable hides the form field, so SendMessage never changes the balance that
-        ' GetBalance stored.
-        Dim strResponse As String = stIn.ReadToEnd()
-        stIn.Close()
+            ' This local variable hides the form field, so SendMessage never changes the balance that
+            ' GetBalance stored.
+            Dim strResponse As String = stIn.ReadToEnd()
+            stIn.Close()
 
-        'Write the Data for V
-        If strResponse = "100" Then
+            'Write the Data for V
+            ' The message has gone out; a site that cannot be reached only loses this usage report.
+            If strResponse = "100" Then
+                Try
+                    Dim Request1 As HttpWebRequest = Net.HttpWebRequest.Create(My.Settings.ProgramSite & "dorviza_desktop.php")
 
-            Dim Request1 As HttpWebRequest = Net.HttpWebRequest.Create(My.Settings.ProgramSite & "dorviza_desktop.php")
+                    Request1.Method = "POST"
+                    Request1.ContentType = "application/x-www-form-urlencoded"
 
-            Request1.Method = "POST"
-            Request1.ContentType = "application/x-www-form-urlencoded"
+                    Dim PostData1 As String = "type=3&isArabic=" & (isArabic(msg)) & "&username=" & System.Uri.EscapeDataString(username) & "&lingth=" & Len(msg) & "&lingthnumber=" & (Len(numbers)) & "&v=" & v
+                    Request1.ContentLength = PostData1.Length
 
-            Dim PostData1 As String = "type=3&isArabic=" & (isArabic(msg)) & "&username=" & username & "&lingth=" & Len(msg) & "&lingthnumber=" & (Len(numbers)) & "&v=" & v
-            Request1.ContentLength = PostData1.Length
+                    Dim stOut1 As New StreamWriter(Request1.GetRequestStream(), System.Text.Encoding.ASCII)
+                    stOut1.Write(PostData1)
+                    stOut1.Close()
 
-            Dim stOut1 As New StreamWriter(Request1.GetRequestStream(), System.Text.Encoding.ASCII)
-            stOut1.Write(PostData1)
-            stOut1.Close()
+                    Dim stIn1 As New StreamReader(Request1.GetResponse().GetResponseStream())
 
-            Dim stIn1 As New StreamReader(Request1.GetResponse().GetResponseStream())
+                    Dim strResponse1 As String = stIn1.ReadToEnd()
+                    stIn1.Close()
+                Catch ex As WebException
+                End Try
 
-            Dim strResponse1 As String = stIn1.ReadToEnd()
-            stIn1.Close()
-
-        End If
-        Return strResponse
+            End If
+            Return strResponse
+        Catch ex As WebException
+            ' A gateway that cannot be reached is reported in words, as its refusals are.
+            Return ex.Message
+        End Try
 
     End Function
 
@@ -458,26 +469,32 @@ Partial Public Class Form1
     End Function
     ''' <summary>
     ''' Stores the raw reply in the strResponse field, which Button3_Click then reads. That reply is
-    ''' either a balance figure or one of the codes 101 to 103 shown below.
+    ''' either a balance figure or one of the codes 101 to 103 shown below, or the reason the
+    ''' gateway could not be reached.
     ''' </summary>
     Private Sub GetBalance(ByVal username As String, ByVal password As String)
         Dim Times As Integer = 0
-        Dim Request As HttpWebRequest = Net.HttpWebRequest.Create(My.Settings.SmsGateway & "getbalance.php")
+        Try
+            Dim Request As HttpWebRequest = Net.HttpWebRequest.Create(My.Settings.SmsGateway & "getbalance.php")
 
-        Request.Method = "POST"
-        Request.ContentType = "application/x-www-form-urlencoded"
+            Request.Method = "POST"
+            Request.ContentType = "application/x-www-form-urlencoded"
 
-        Dim PostData As String = "username=" & username & "&password=" & password
-        Request.ContentLength = PostData.Length
+            Dim PostData As String = "username=" & System.Uri.EscapeDataString(username) & "&password=" & System.Uri.EscapeDataString(password)
+            Request.ContentLength = PostData.Length
 
-        Dim stOut As New StreamWriter(Request.GetRequestStream(), System.Text.Encoding.ASCII)
-        stOut.Write(PostData)
-        stOut.Close()
+            Dim stOut As New StreamWriter(Request.GetRequestStream(), System.Text.Encoding.ASCII)
+            stOut.Write(PostData)
+            stOut.Close()
 
-        Dim stIn As New StreamReader(Request.GetResponse().GetResponseStream())
+            Dim stIn As New StreamReader(Request.GetResponse().GetResponseStream())
 
-        strResponse = stIn.ReadToEnd()
-        stIn.Close()
+            strResponse = stIn.ReadToEnd()
+            stIn.Close()
+        Catch ex As WebException
+            ' A gateway that cannot be reached leaves its reason where the balance would be.
+            strResponse = ex.Message
+        End Try
 
         Select Case strResponse
             Case "101"

@@ -301,6 +301,7 @@ Partial Public Class Form1
             Dim Adp As OleDbDataAdapter = New OleDbDataAdapter("SELECT Mobile FROM student;", ConNorthWind)
             Ds = New DataSet
             Adp.Fill(Ds)
+            ConNorthWind.Close()
 
 
             ' An empty table gives -1, so the loop is skipped and the summary reports zero sent
@@ -520,6 +521,7 @@ Partial Public Class Form1
         Adp = New OleDbDataAdapter("SELECT Provider AS [البوابة] , [User Name] as [اسم المستخدم] , Password as [كلمة السر], sender as [المرسل] FROM Settings_Messages;", conn)
         Ds = New DataSet
         Adp.Fill(Ds)
+        conn.Close()
 
         UserName = Ds.Tables(0).Rows(0)(1).ToString
         Password = Ds.Tables(0).Rows(0)(2).ToString

@@ -40,33 +40,38 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button20_Click(sender As Object, e As EventArgs) Handles Button20.Click
-        Dim request As System.Net.HttpWebRequest = System.Net.WebRequest.Create(
-          My.Settings.ProgramSite & "dorviza_desktop.php")
-        request.Method = "POST"
-        request.ContentType = "application/x-www-form-urlencoded"
-        Dim postData As String = "type=1"
-        ' ContentLength equals the character count only because the body is written as ASCII, one
-        ' byte per character.
-        request.ContentLength = postData.Length
-        Dim writer As New System.IO.StreamWriter(request.GetRequestStream(),
-            System.Text.Encoding.ASCII)
-        writer.Write(postData)
-        writer.Close()
-        ' Get response  
-        Dim respStr As String = " "
-        ' Network failures surface as exceptions from GetRequestStream or GetResponse.
-        Dim respReader As System.IO.StreamReader = New System.IO.StreamReader(request.GetResponse().GetResponseStream())
-        respStr = respReader.ReadToEnd()
-        respReader.Close()
-        ' Only an exact match with this string counts as current; any other reply, including extra
-        ' whitespace or an error page, offers the download.
-        If respStr = "v1.1.2" Then
-            MsgBox("لا يوجد تحديثات جديدة حاليا ", MsgBoxStyle.OkOnly, Nothing)
-        Else
-            If MessageBox.Show("يتوفر الآن اصدار حديث للبرنامج . هل تود تنزيل الاصدار الجديد؟", "تحذير ", MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                Process.Start("http://dorviza.example/Download")
+        Try
+            Dim request As System.Net.HttpWebRequest = System.Net.WebRequest.Create(
+              My.Settings.ProgramSite & "dorviza_desktop.php")
+            request.Method = "POST"
+            request.ContentType = "application/x-www-form-urlencoded"
+            Dim postData As String = "type=1"
+            ' ContentLength equals the character count only because the body is written as ASCII, one
+            ' byte per character.
+            request.ContentLength = postData.Length
+            Dim writer As New System.IO.StreamWriter(request.GetRequestStream(),
+                System.Text.Encoding.ASCII)
+            writer.Write(postData)
+            writer.Close()
+            ' Get response  
+            Dim respStr As String = " "
+            ' Network failures surface as exceptions from GetRequestStream or GetResponse, and their
+            ' message is shown.
+            Dim respReader As System.IO.StreamReader = New System.IO.StreamReader(request.GetResponse().GetResponseStream())
+            respStr = respReader.ReadToEnd()
+            respReader.Close()
+            ' Only an exact match with this string counts as current; any other reply, including extra
+            ' whitespace or an error page, offers the download.
+            If respStr = "v1.1.2" Then
+                MsgBox("لا يوجد تحديثات جديدة حاليا ", MsgBoxStyle.OkOnly, Nothing)
+            Else
+                If MessageBox.Show("يتوفر الآن اصدار حديث للبرنامج . هل تود تنزيل الاصدار الجديد؟", "تحذير ", MessageBoxButtons.YesNo) = DialogResult.Yes Then
+                    Process.Start("http://dorviza.example/Download")
+                End If
             End If
-        End If
+        Catch ex As System.Net.WebException
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub Button21_Click(sender As Object, e As EventArgs)

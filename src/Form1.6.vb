@@ -114,10 +114,10 @@ Partial Public Class Form1
                     temp = "م" + vbLf
                     tata = Records(1) + 1
                     ' This page's numbering starts from the count left by page 0.
-                    For i1 As Integer = count + 1 To count + tata
+                    For i1 As Integer = count + 1 To count + tata - 1
                         temp = (temp) & (i1).ToString & vbLf
                     Next
-                    count = count + tata
+                    count = count + tata - 1
 
                     s8 = "الحــالة" + vbLf + Status(1)
                     s4 = ("") + "التاريخ" + vbLf + (Date_(1))
@@ -129,10 +129,10 @@ Partial Public Class Form1
                 If p = 2 And pagenumber >= 2 Then
                     temp = "م" + vbLf
                     tata = Records(2) + 1
-                    For i1 As Integer = count To count + tata
+                    For i1 As Integer = count + 1 To count + tata - 1
                         temp = (temp) & (i1).ToString & vbLf
                     Next
-                    count = count + tata
+                    count = count + tata - 1
 
                     s8 = "الحــالة" + vbLf + Status(2)
                     s4 = ("") + "التاريخ" + vbLf + (Date_(2))
@@ -144,10 +144,10 @@ Partial Public Class Form1
                 If p = 3 And pagenumber >= 3 Then
                     temp = "م" + vbLf
                     tata = Records(3) + 1
-                    For i1 As Integer = count To count + tata
+                    For i1 As Integer = count + 1 To count + tata - 1
                         temp = (temp) & (i1).ToString & vbLf
                     Next
-                    count = count + tata
+                    count = count + tata - 1
                     s8 = "الحــالة" + vbLf + Status(3)
                     s4 = ("") + "التاريخ" + vbLf + (Date_(3))
                     s5 = "جوال ولي الامر" + vbLf + Mobile(3)
@@ -158,10 +158,10 @@ Partial Public Class Form1
                 If p = 4 And pagenumber >= 4 Then
                     temp = "م" + vbLf
                     tata = Records(4) + 1
-                    For i1 As Integer = count To count + tata
+                    For i1 As Integer = count + 1 To count + tata - 1
                         temp = (temp) & (i1).ToString & vbLf
                     Next
-                    count = count + tata
+                    count = count + tata - 1
 
                     s8 = "الحــالة" + vbLf + Status(4)
                     s4 = ("") + "التاريخ" + vbLf + (Date_(4))
@@ -299,10 +299,10 @@ Partial Public Class Form1
                     temp1 = "م" + vbLf
                     tata1 = Records(1) + 1
 
-                    For j1 As Integer = count + 1 To count + tata1
+                    For j1 As Integer = count + 1 To count + tata1 - 1
                         temp1 = temp1 & (j1).ToString & vbLf
                     Next
-                    count = count + tata1
+                    count = count + tata1 - 1
 
                     s1 = "اســـم الطــالــب" + s_name + vbLf + Students(1)
                     s2 = ("") + "رقــم الهــوية" + vbLf + (id_num(1))
@@ -315,10 +315,10 @@ Partial Public Class Form1
                 If p = 2 And pagenumber >= 2 Then
                     temp1 = "م" + vbLf
                     tata1 = Records(2) + 1
-                    For j1 As Integer = count To count + tata1
+                    For j1 As Integer = count + 1 To count + tata1 - 1
                         temp1 = temp1 & (j1).ToString & vbLf
                     Next
-                    count = count + tata1
+                    count = count + tata1 - 1
 
                     s1 = "اســـم الطــالــب" + s_name + vbLf + Students(2)
                     s2 = ("") + "رقــم الهــوية" + vbLf + (id_num(2))
@@ -331,11 +331,11 @@ Partial Public Class Form1
                     temp1 = "م" + vbLf
                     tata1 = Records(3) + 1
 
-                    For j1 As Integer = count To count + tata1
+                    For j1 As Integer = count + 1 To count + tata1 - 1
                         temp1 = temp1 & (j1).ToString & vbLf
                     Next
 
-                    count = count + tata1
+                    count = count + tata1 - 1
 
                     s1 = "اســـم الطــالــب" + s_name + vbLf + Students(3)
                     s2 = ("") + "رقــم الهــوية" + vbLf + (id_num(3))
@@ -348,11 +348,11 @@ Partial Public Class Form1
                     temp1 = "م" + vbLf
                     tata1 = Records(4) + 1
 
-                    For j1 As Integer = count To count + tata1
+                    For j1 As Integer = count + 1 To count + tata1 - 1
                         temp1 = temp1 & (j1).ToString & vbLf
                     Next
 
-                    count = count + tata1
+                    count = count + tata1 - 1
 
                     s1 = "اســـم الطــالــب" + s_name + vbLf + Students(4)
                     s2 = ("") + "رقــم الهــوية" + vbLf + (id_num(4))

@@ -15,7 +15,7 @@ Partial Public Class Form1
     Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
         p = 0
         If PrintDialog1.Document Is PrintDocument1 Then
-            PrintDialog1.ShowDialog()
+            If PrintDialog1.ShowDialog() <> DialogResult.OK Then e.Cancel = True
         Else
             PrintDialog1.Document = PrintDocument1
         End If
@@ -37,6 +37,7 @@ Partial Public Class Form1
 
         For i = 0 To 4 Step 1
             Records(i) = 0
+            id_num(i) = ""
             Status(i) = ""
             Date_(i) = ""
             Mobile(i) = ""

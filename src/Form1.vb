@@ -122,25 +122,29 @@ Partial Public Class Form1
         studentDataGridView.Columns(3).ReadOnly = False
 
         conn.Close()
-        Dim request As HttpWebRequest = HttpWebRequest.Create(My.Settings.UpdateServer & "desktop.php")
-        request.Method = "POST"
-        request.ContentType = "application/x-www-form-urlencoded"
-        Dim postData As String = "type=2"
-        ' With ASCII every character is one byte, so the length is the byte count ("type=2" gives
-        ' 6); it must be set before the request stream is opened.
-        request.ContentLength = postData.Length
-        Dim myWriter As New StreamWriter(request.GetRequestStream(), Encoding.ASCII)
-        myWriter.Write(postData)
-        ' Closing the writer ends the request body, which has to happen before GetResponse.
-        myWriter.Close()
-        Dim strResponse As String = " "
-        Dim objSR As New StreamReader(request.GetResponse().GetResponseStream())
-        strResponse = objSR.ReadToEnd()
-        objSR.Close()
-        ' Any reply other than exactly one space shows the panel, including an empty one.
-        If strResponse <> " " Then
-            Panel1.Visible = True
-        End If
+        ' Without an answer from the update server the notice panel stays hidden.
+        Try
+            Dim request As HttpWebRequest = HttpWebRequest.Create(My.Settings.UpdateServer & "desktop.php")
+            request.Method = "POST"
+            request.ContentType = "application/x-www-form-urlencoded"
+            Dim postData As String = "type=2"
+            ' With ASCII every character is one byte, so the length is the byte count ("type=2" gives
+            ' 6); it must be set before the request stream is opened.
+            request.ContentLength = postData.Length
+            Dim myWriter As New StreamWriter(request.GetRequestStream(), Encoding.ASCII)
+            myWriter.Write(postData)
+            ' Closing the writer ends the request body, which has to happen before GetResponse.
+            myWriter.Close()
+            Dim strResponse As String = " "
+            Dim objSR As New StreamReader(request.GetResponse().GetResponseStream())
+            strResponse = objSR.ReadToEnd()
+            objSR.Close()
+            ' Any reply other than exactly one space shows the panel, including an empty one.
+            If strResponse <> " " Then
+                Panel1.Visible = True
+            End If
+        Catch ex As WebException
+        End Try
     End Sub
 
 End Class

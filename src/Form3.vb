@@ -10,10 +10,12 @@ Public Class Form3
 
         If TextBox1.Text = "" Then
             MsgBox("من فضلك اكتب اسمك")
+            Exit Sub
         End If
 
         If TextBox2.Text = "" Then
             MsgBox("من فضلك اكتب طريقة التواصل")
+            Exit Sub
         End If
 
         Dim PostData As String
@@ -22,34 +24,39 @@ Public Class Form3
         Dim Writer As StreamWriter
         Dim ResponseData As String
 
-        Request = DirectCast(WebRequest.Create(My.Settings.Portal & "desktop_api.php"), HttpWebRequest)
+        Try
+            Request = DirectCast(WebRequest.Create(My.Settings.Portal & "desktop_api.php"), HttpWebRequest)
 
-        Request.Method = "POST"
-        Request.ContentType = "application/x-www-form-urlencoded"
+            Request.Method = "POST"
+            Request.ContentType = "application/x-www-form-urlencoded"
 
-        ' Escaping stops user text from splitting fields, e.g. "a&b" is sent as "a%26b". Arabic
-        ' text goes out as UTF-8 percent escapes.
-        PostData = "type=Contact" &
-                    "&sname=" & Uri.EscapeDataString(TextBox1.Text) &
-                    "&Contact=" & Uri.EscapeDataString(TextBox2.Text) &
-                    "&message=" & Uri.EscapeDataString(TextBox3.Text)
+            ' Escaping stops user text from splitting fields, e.g. "a&b" is sent as "a%26b". Arabic
+            ' text goes out as UTF-8 percent escapes.
+            PostData = "type=Contact" &
+                        "&sname=" & Uri.EscapeDataString(TextBox1.Text) &
+                        "&Contact=" & Uri.EscapeDataString(TextBox2.Text) &
+                        "&message=" & Uri.EscapeDataString(TextBox3.Text)
 
-        ' This counts characters. It equals the byte count only because the escaped body is pure
-        ' ASCII, one byte per character.
-        Request.ContentLength = PostData.Length
+            ' This counts characters. It equals the byte count only because the escaped body is pure
+            ' ASCII, one byte per character.
+            Request.ContentLength = PostData.Length
 
-        Writer = New StreamWriter(Request.GetRequestStream(), System.Text.Encoding.ASCII)
+            Writer = New StreamWriter(Request.GetRequestStream(), System.Text.Encoding.ASCII)
 
-        Writer.Write(PostData)
+            Writer.Write(PostData)
 
-        ' Closing flushes the body, which must happen before GetResponse.
-        Writer.Close()
+            ' Closing flushes the body, which must happen before GetResponse.
+            Writer.Close()
 
-        Reader = New StreamReader(Request.GetResponse().GetResponseStream())
+            Reader = New StreamReader(Request.GetResponse().GetResponseStream())
 
-        ResponseData = Reader.ReadToEnd()
+            ResponseData = Reader.ReadToEnd()
 
-        Reader.Close()
+            Reader.Close()
+        Catch ex As WebException
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
 
         If TextBox1.Text = "" Or TextBox2.Text = "" Then
             Exit Sub

@@ -1,4 +1,3 @@
-Imports System.Configuration
 Imports dorviza
 
 ''' <summary>The program's own windows (its default instances), the way in, and SQL through the program's OleDb classes.</summary>
@@ -26,12 +25,6 @@ Public Class App
 
     <OneTimeSetUp>
     Public Sub StartServers()
-        ' Mono's settings provider reads only the starting program's config, and a test run has none:
-        ' the addresses of tests.dll.config (stubs/App.config) are handed to the settings here.
-        Dim section As ClientSettingsSection = ConfigurationManager.GetSection("applicationSettings/dorviza.My.MySettings")
-        For Each setting As SettingElement In section.Settings
-            Global.dorviza.My.MySettings.Default(setting.Name) = setting.Value.ValueXml.InnerText
-        Next
         Servers.Start()
     End Sub
 

@@ -53,6 +53,18 @@ Public Class RecordCases
     End Sub
 
     <Test>
+    Public Sub AGatewayOutOfReachStillSavesTheCaseAndSaysWhyNoMessageWent()
+        Servers.OutOfReach("SmsGateway")
+        App.CheckStudents(Boys2, "1", 1)
+        Dialogs.Expect(DialogResult.Yes)
+        App.Form1.Button3.PerformClick()
+        Assert.That(Dialogs.Texts.First(), Does.Contain("قد يكون رصيد الرسائل المتبقي لا يكفي"))
+        Assert.That(Dialogs.Texts.Last(), [Is].EqualTo("تم حفظ سجل واحد"))
+        Assert.That(Dialogs.Texts.Count, [Is].EqualTo(3))
+        Assert.That(App.Query("SELECT id FROM student_Cases").Rows.Count, [Is].EqualTo(1))
+    End Sub
+
+    <Test>
     Public Sub AShortBalanceWarnsAndNoSavesNothing()
         Servers.Start(accounts:="school:secret:2")
         App.CheckStudents(Boys2, "1", 1)

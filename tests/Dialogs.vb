@@ -58,8 +58,8 @@ Public Module Dialogs
         Dim box As TextBox = Controls(form).OfType(Of TextBox)().FirstOrDefault()
         Texts.Add(String.Join(" | ", form.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(form))).Concat(Controls(form).OfType(Of Label)().Select(Function(l) l.Text)).Where(Function(t) t <> "")))
         If Controls(form).OfType(Of ComboBox)().Any() Then
-            ' The printer dialog that PrintDocument1_BeginPrint opens: the code goes on whatever it answers.
-            form.DialogResult = DialogResult.Cancel
+            ' The printer dialog that PrintDocument1_BeginPrint opens: OK goes on to print.
+            form.DialogResult = DialogResult.OK
         ElseIf box IsNot Nothing Then
             box.Text = If(Replies.Count > 0, CStr(Replies.Dequeue()), "")
             form.DialogResult = DialogResult.OK

@@ -12,8 +12,11 @@ Public Class ImportStudents
         Assert.That(Dialogs.Texts, Has.Some.Contains("تم استيراد 4سجل بنجاح"))
         Assert.That(App.Query("SELECT id, sname, Grade, class, Mobile FROM student WHERE id = ?", "1100000003").Rows(0).ItemArray,
                     [Is].EqualTo({"1100000003", "سعد فهد", "الثاني الابتدائي", "1", "966500000003"}))
+        ' The last row is in another grade and class than the row before it.
+        Assert.That(App.Query("SELECT id, sname, Grade, class, Mobile FROM student WHERE id = ?", "1100000002").Rows(0).ItemArray,
+                    [Is].EqualTo({"1100000002", "خالد سعد", "الأول الابتدائي", "2", "966500000002"}))
         Assert.That(App.Query("SELECT Grade, iClass FROM classtabel").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "/" & r(1)),
-                    [Is].EqualTo({"الأول الابتدائي/1", "الأول الابتدائي/2", "الثاني الابتدائي/1"}))
+                    [Is].EqualTo({"الأول الابتدائي/1", "الثاني الابتدائي/1", "الأول الابتدائي/2"}))
 
         App.Form1.TabControl1.SelectedIndex = 0
         Assert.That(App.Form1.ComboBox1.Items.Count, [Is].EqualTo(2))

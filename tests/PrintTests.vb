@@ -1,4 +1,5 @@
 Imports System.Drawing.Printing
+Imports System.Reflection
 
 <TestFixture>
 Public Class PrintReports
@@ -23,6 +24,11 @@ Public Class PrintReports
     Private Sub Counted(ByVal sender As Object, ByVal e As PrintPageEventArgs)
         pages += 1
     End Sub
+
+    ''' <summary>The running row number the report's pages have reached, the last one printed.</summary>
+    Private Function LastNumber() As Integer
+        Return CInt(GetType(dorviza.Form1).GetField("count", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(App.Form1))
+    End Function
 
     Private Sub AssertHeader(ByVal expectedPages As Integer)
         Assert.That(Dialogs.Texts, Has.Some.EqualTo("preview"))
@@ -73,6 +79,14 @@ Public Class PrintReports
         AssertHeader(2)
         Assert.That(App.Form1.titel, [Is].EqualTo("بيان بغياب الطالبات بتاريخ " & App.Form1.DateTimePicker2.Text))
         Assert.That(App.Form1.PrintDocument1.DefaultPageSettings.Landscape, [Is].False)
+
+        ' Five pages number their rows 1 to 141 without a gap or a repeat.
+        AddCases(105, "سعد فهد", App.Form1.DateTimePicker2.Text)
+        pages = 0
+        Dialogs.Expect()
+        App.Form1.Button24.PerformClick()
+        AssertHeader(5)
+        Assert.That(LastNumber(), [Is].EqualTo(141))
     End Sub
 
     <Test>
@@ -94,5 +108,12 @@ Public Class PrintReports
         Dialogs.Expect()
         App.Form1.Button25.PerformClick()
         AssertHeader(2)
+
+        AddCases(105, "سعد فهد", "اليوم")
+        pages = 0
+        Dialogs.Expect()
+        App.Form1.Button25.PerformClick()
+        AssertHeader(5)
+        Assert.That(LastNumber(), [Is].EqualTo(141))
     End Sub
 End Class

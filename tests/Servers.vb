@@ -1,7 +1,8 @@
+Imports System.Configuration
 Imports System.Diagnostics
 Imports System.Net.Sockets
 
-''' <summary>Starts the server stand-in (stubs/Servers) on 127.0.0.1:8765 with what it is to hold, and reads what it received.</summary>
+''' <summary>Starts the server stand-in (stubs/Servers) on 127.0.0.1:8765 with what it is to hold, points the program at it, and reads what it received.</summary>
 Public Module Servers
     Private server As Process
     Public OutDir As String
@@ -9,6 +10,12 @@ Public Module Servers
 
     Public Sub Start(Optional ByVal news As String = " ", Optional ByVal version As String = "v1.1.2", Optional ByVal accounts As String = Account)
         [Stop]()
+        ' Mono's settings provider reads only the starting program's config, and a test run has none:
+        ' the addresses of tests.dll.config (stubs/App.config) are handed to the settings here.
+        Dim section As ClientSettingsSection = ConfigurationManager.GetSection("applicationSettings/dorviza.My.MySettings")
+        For Each setting As SettingElement In section.Settings
+            Global.dorviza.My.MySettings.Default(setting.Name) = setting.Value.ValueXml.InnerText
+        Next
         OutDir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Dim args As String = String.Format("Servers.exe --out ""{0}"" --news ""{1}"" --version ""{2}""", OutDir, news, version)
         For Each one As String In accounts.Split(" "c)
@@ -24,6 +31,11 @@ Public Module Servers
                 Threading.Thread.Sleep(100)
             End Try
         Next
+    End Sub
+
+    ''' <summary>Points an address setting (SmsGateway, UpdateServer, ProgramSite, Portal) at a closed port, as a server out of reach.</summary>
+    Public Sub OutOfReach(ByVal setting As String)
+        Global.dorviza.My.MySettings.Default(setting) = "http://127.0.0.1:1/"
     End Sub
 
     Public Sub [Stop]()

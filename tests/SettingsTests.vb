@@ -27,6 +27,12 @@ Public Class MessagesAndSettings
         Send(1, "", "إجازة يوم الخميس")
         Assert.That(Dialogs.Texts, [Is].EqualTo({"تم ارسال 4 رسالة" & vbLf & "لم يتم ارسال 0رسالة"}))
         Assert.That(Servers.Received("outbox.txt").Length, [Is].EqualTo(5))
+
+        ' A program site out of reach loses only the usage reports that follow each message sent.
+        Servers.OutOfReach("ProgramSite")
+        Send(1, "", "إجازة يوم الخميس")
+        Assert.That(Dialogs.Texts, [Is].EqualTo({"تم ارسال 4 رسالة" & vbLf & "لم يتم ارسال 0رسالة"}))
+        Assert.That(Servers.Received("outbox.txt").Length, [Is].EqualTo(9))
     End Sub
 
     <Test>

@@ -126,6 +126,13 @@ Public Class ServersOfTheProgram
         other.Show()
         Assert.That(other.Panel1.Visible, [Is].False)
         other.Hide()
+
+        Servers.OutOfReach("UpdateServer")
+        other = New Form1
+        other.Show()
+        Assert.That(other.Visible)
+        Assert.That(other.Panel1.Visible, [Is].False)
+        other.Hide()
     End Sub
 
     <Test>
@@ -140,6 +147,12 @@ Public Class ServersOfTheProgram
         Dialogs.Expect(DialogResult.No)
         App.Form1.Button20.PerformClick()
         Assert.That(Dialogs.Texts, Has.Some.Contains("يتوفر الآن اصدار حديث"))
+
+        Servers.OutOfReach("ProgramSite")
+        Dialogs.Expect()
+        App.Form1.Button20.PerformClick()
+        Assert.That(Dialogs.Texts, Has.Count.EqualTo(1))
+        Assert.That(Dialogs.Texts, Has.None.Contains("اصدار"))
     End Sub
 
     <Test>
@@ -163,6 +176,14 @@ Public Class ServersOfTheProgram
         form3.Button1.PerformClick()
         Assert.That(Dialogs.Texts, Has.Some.Contains("من فضلك اكتب اسمك"))
         Assert.That(Dialogs.Texts, Has.None.Contains("شكرا"))
+        Assert.That(Servers.Received("contact.txt").Length, [Is].EqualTo(1))
+
+        Servers.OutOfReach("Portal")
+        Dialogs.Expect()
+        form3.TextBox1.Text = "سالم"
+        form3.Button1.PerformClick()
+        Assert.That(Dialogs.Texts, Has.Count.EqualTo(1))
+        Assert.That(form3.Visible)
         form3.Close()
         Assert.That(App.Form1.Visible)
     End Sub
