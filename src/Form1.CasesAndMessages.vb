@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public v As String
+    Public version As String
     Public strResponse As String
     Public UserName As String
 
@@ -19,27 +19,24 @@ Partial Public Class Form1
 
     Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
         ProgressBar2.Visible = True
-        Dim cmd, cmd1 As OleDbCommand
+        Dim cmd1 As OleDbCommand
         Dim DataSet As DataSet
         Dim adapter As OleDbDataAdapter
         Dim sql1 As String
-        Dim name As String
+        Dim studentId As String
         Dim tmobile As String
-        Dim tgrade As String
+        Dim tclass As String
         Dim todate As String
-        Dim openfile As String
-        Dim v1 As Boolean
-        Dim cCase As String
-        Dim class1 As String
+        Dim caseName As String
+        Dim proceed As Boolean
+        Dim template As String
+        Dim tgrade As String
 
-        Dim small As String
-        Dim mobiles As String
+        Dim message As String
+        Dim studentName As String
 
-        Dim r As String()
-        v1 = False
+        proceed = False
 
-        ReDim r(1)
-        cmd = New OleDbCommand()
         Dim accd As New System.Data.OleDb.OleDbConnection(conns)
         accd.Open()
 
@@ -53,7 +50,7 @@ Partial Public Class Form1
         ' empty Settings_Messages table throws here.
         UserName = DataSet.Tables(0).Rows(0).Item(1).ToString
         Password = DataSet.Tables(0).Rows(0).Item(2).ToString
-        sender = DataSet.Tables(0).Rows(0).Item(3).ToString
+        SenderName = DataSet.Tables(0).Rows(0).Item(3).ToString
 
 
 
@@ -102,15 +99,15 @@ Partial Public Class Form1
         ' non-numeric response gives Val 0, so any selected row warns.
         If count > Val(strResponse) / 2.5 Then
             If MessageBox.Show("قد يكون رصيد الرسائل المتبقي لا يكفي  ... هل تود بالفعل اكمال الحفظ والارسال", "تحذير ", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                v1 = True
+                proceed = True
             Else
             End If
         Else
-            v1 = True
+            proceed = True
         End If
         '----------------------------------------------------------------------------------
 
-        If v1 = True Then
+        If proceed = True Then
 
             adapter = New System.Data.OleDb.OleDbDataAdapter("SELECT Cases.Case, Cases.messages FROM Cases WHERE (((Cases.Case)=?));", accd)
             adapter.SelectCommand.Parameters.AddWithValue("?", ComboBox3.Text & "")
@@ -119,55 +116,55 @@ Partial Public Class Form1
             adapter.Fill(DataSet)
             ' The template comes from the first Cases row matching the chosen case. If no row
             ' matches, this throws.
-            cCase = DataSet.Tables(0).Rows(0).Item(1).ToString
+            template = DataSet.Tables(0).Rows(0).Item(1).ToString
 
             count = 0
 
             For i = 0 To studentDataGridView.Rows.Count - 1
 
                 If studentDataGridView.Rows(i).Cells(0).Value = True Then
-                    name = studentDataGridView.Rows(i).Cells(1).Value
-                    mobiles = studentDataGridView.Rows(i).Cells(2).Value
+                    studentId = studentDataGridView.Rows(i).Cells(1).Value
+                    studentName = studentDataGridView.Rows(i).Cells(2).Value
 
 
                     ' On tab 0 the class and grade come from the combo boxes for every row. On tab
-                    ' 1 the grade comes from column 4 of each row. For any other tab, values left
+                    ' 1 the class comes from column 4 of each row. For any other tab, values left
                     ' from the previous row are reused.
                     Select Case TabControl3.SelectedIndex
                         Case 0
-                            class1 = ComboBox1.Text
-                            tgrade = ComboBox2.Text
+                            tgrade = ComboBox1.Text
+                            tclass = ComboBox2.Text
                         Case 1
-                            class1 = ComboBox11.Text
-                            tgrade = studentDataGridView.Rows(i).Cells(4).Value
+                            tgrade = ComboBox11.Text
+                            tclass = studentDataGridView.Rows(i).Cells(4).Value
 
                     End Select
                     'in case itfix as string it will give * while it is col so i remove *.
                     tmobile = Val(studentDataGridView.Rows(i).Cells(3).Value)
                     todate = DateTimePicker1.Text
-                    openfile = ComboBox3.Text
+                    caseName = ComboBox3.Text
                     ' The order of these replacements matters. (1) becomes the first
                     ' space-separated word of column 2 and (2) the whole value, so "Ali Hassan"
                     ' gives "Ali" and "Ali Hassan". Text already substituted can be hit by a later
                     ' placeholder if it contains "(3)" to "(6)".
-                    small = Replace(cCase, "(1)", Split(mobiles, " ", 2).First.ToString)
-                    small = Replace(small, "(2)", mobiles)
-                    small = Replace(small, "(3)", name)
-                    small = Replace(small, "(4)", class1)
-                    small = Replace(small, "(5)", tgrade)
-                    small = Replace(small, "(6)", todate)
+                    message = Replace(template, "(1)", Split(studentName, " ", 2).First.ToString)
+                    message = Replace(message, "(2)", studentName)
+                    message = Replace(message, "(3)", studentId)
+                    message = Replace(message, "(4)", tgrade)
+                    message = Replace(message, "(5)", tclass)
+                    message = Replace(message, "(6)", todate)
 
 
                     sql1 = "INSERT INTO student_Cases ( id, sname, Grade, tclass, Mobile, Cases, sdate , message) VALUES ( ? , ? , ? , ? , ? , ? , ? , ? ); "
                     cmd1 = New OleDbCommand(sql1, accd)
-                    cmd1.Parameters.AddWithValue("?", name & "")
-                    cmd1.Parameters.AddWithValue("?", mobiles & "")
-                    cmd1.Parameters.AddWithValue("?", class1 & "")
+                    cmd1.Parameters.AddWithValue("?", studentId & "")
+                    cmd1.Parameters.AddWithValue("?", studentName & "")
                     cmd1.Parameters.AddWithValue("?", tgrade & "")
+                    cmd1.Parameters.AddWithValue("?", tclass & "")
                     cmd1.Parameters.AddWithValue("?", tmobile & "")
-                    cmd1.Parameters.AddWithValue("?", openfile & "")
+                    cmd1.Parameters.AddWithValue("?", caseName & "")
                     cmd1.Parameters.AddWithValue("?", todate & "")
-                    cmd1.Parameters.AddWithValue("?", small & "")
+                    cmd1.Parameters.AddWithValue("?", message & "")
                     cmd1.ExecuteNonQuery()
 
                     ' The row is unchecked and recoloured before the send, so a second click never
@@ -181,7 +178,7 @@ Partial Public Class Form1
                     Next
                     count = count + 1
                     Dim msgR As String
-                    msgR = SendMessage(UserName, Password, small, sender, tmobile)
+                    msgR = SendMessage(UserName, Password, message, SenderName, tmobile)
 
                     ' The gateway reports success as "1" or "100". Those codes stay silent; any
                     ' other reply opens one message box per row.
@@ -428,7 +425,7 @@ Partial Public Class Form1
                     Request1.Method = "POST"
                     Request1.ContentType = "application/x-www-form-urlencoded"
 
-                    Dim PostData1 As String = "type=3&isArabic=" & (isArabic(msg)) & "&username=" & System.Uri.EscapeDataString(username) & "&lingth=" & Len(msg) & "&lingthnumber=" & (Len(numbers)) & "&v=" & v
+                    Dim PostData1 As String = "type=3&isArabic=" & (isArabic(msg)) & "&username=" & System.Uri.EscapeDataString(username) & "&lingth=" & Len(msg) & "&lingthnumber=" & (Len(numbers)) & "&v=" & version
                     Request1.ContentLength = PostData1.Length
 
                     Dim stOut1 As New StreamWriter(Request1.GetRequestStream(), System.Text.Encoding.ASCII)

@@ -6,7 +6,7 @@ Partial Public Class Form1
 
     Public conns As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & My.Computer.FileSystem.SpecialDirectories.MyDocuments.ToString() & "\dorviza\dorviza.mdb;Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
     Public Password As String
-    Public sender As String
+    Public SenderName As String
 
     Dim APP As Microsoft.Office.Interop.Excel.Application
 

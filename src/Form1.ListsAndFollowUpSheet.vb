@@ -60,9 +60,9 @@ Partial Public Class Form1
             Dim respReader As System.IO.StreamReader = New System.IO.StreamReader(request.GetResponse().GetResponseStream())
             respStr = respReader.ReadToEnd()
             respReader.Close()
-            ' Only an exact match with this string counts as current; any other reply, including extra
+            ' Only an exact match with "v" and the version counts as current; any other reply, including extra
             ' whitespace or an error page, offers the download.
-            If respStr = "v1.1.2" Then
+            If respStr = "v" & version Then
                 MsgBox("لا يوجد تحديثات جديدة حاليا ", MsgBoxStyle.OkOnly, Nothing)
             Else
                 If MessageBox.Show("يتوفر الآن اصدار حديث للبرنامج . هل تود تنزيل الاصدار الجديد؟", "تحذير ", MessageBoxButtons.YesNo) = DialogResult.Yes Then

@@ -205,8 +205,8 @@ Partial Public Class Form1
                 ' sender.
                 UserName = Ds.Tables(0).Rows(0)(1).ToString
                 Password = Ds.Tables(0).Rows(0)(2).ToString
-                sender = Ds.Tables(0).Rows(0)(3).ToString
-                TxtSender.Text = sender
+                SenderName = Ds.Tables(0).Rows(0)(3).ToString
+                TxtSender.Text = SenderName
                 conn.Close()
 
                 ' Index 0 is the single-number mode; the send button treats index 1 as "send to
@@ -525,7 +525,7 @@ Partial Public Class Form1
 
         UserName = Ds.Tables(0).Rows(0)(1).ToString
         Password = Ds.Tables(0).Rows(0)(2).ToString
-        sender = Ds.Tables(0).Rows(0)(3).ToString
+        SenderName = Ds.Tables(0).Rows(0)(3).ToString
 
         GetBalance(UserName, Password)
 

@@ -67,7 +67,7 @@ Partial Public Class Form1
     ' حمل الفومة
     Private Sub Form1_Load(sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        v = "1.1.2" ' اصدار البرنامج
+        version = "1.1.2" ' اصدار البرنامج
 
         ' Later formatting on this thread follows ar-SA, including dates, which use that culture's
         ' default calendar.
