@@ -6,7 +6,7 @@ Imports System.Xml.XPath
 
 Partial Public Class Form1
 
-    Dim f As Integer
+    Dim pendingAction As Integer
 
     ''' <summary>
     ''' Cascades a grade change down to the class and student lists; the students depend on the
@@ -16,9 +16,9 @@ Partial Public Class Form1
         Dim Adp As OleDbDataAdapter
         Dim Ds As DataSet
 
-        Dim ConNorthWind As OleDbConnection = New OleDbConnection(Conns)
+        Dim conn As OleDbConnection = New OleDbConnection(Conns)
 
-        Adp = New OleDbDataAdapter("SELECT iClass FROM classtabel WHERE Grade =?;", ConNorthWind)
+        Adp = New OleDbDataAdapter("SELECT iClass FROM classtabel WHERE Grade =?;", conn)
         Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox4.Text)
         Ds = New DataSet
         Adp.Fill(Ds)
@@ -30,7 +30,7 @@ Partial Public Class Form1
 
         ' OleDb parameters are positional: the values must be added in the order the ? marks
         ' appear, whatever name is passed.
-        Adp = New OleDbDataAdapter("SELECT sname FROM student WHERE (((student.Grade)=?) AND ((student.class)=?));", ConNorthWind)
+        Adp = New OleDbDataAdapter("SELECT sname FROM student WHERE (((student.Grade)=?) AND ((student.class)=?));", conn)
         Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox4.Text)
         Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox5.Text)
         Ds = New DataSet
@@ -39,7 +39,7 @@ Partial Public Class Form1
         ComboBox6.DisplayMember = "sname"
 
         ' Fill opens and closes a connection it finds closed, so nothing is left open here.
-        ConNorthWind.Close()
+        conn.Close()
 
     End Sub
 
@@ -51,10 +51,10 @@ Partial Public Class Form1
         Dim Adp As OleDbDataAdapter
         Dim Ds As DataSet
 
-        Dim ConNorthWind As OleDbConnection = New OleDbConnection(Conns)
+        Dim conn As OleDbConnection = New OleDbConnection(Conns)
 
 
-        Adp = New OleDbDataAdapter("SELECT sname FROM student WHERE (((student.Grade)=?) AND ((student.class)=?));", ConNorthWind)
+        Adp = New OleDbDataAdapter("SELECT sname FROM student WHERE (((student.Grade)=?) AND ((student.class)=?));", conn)
         Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox4.Text)
         Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox5.Text)
         Ds = New DataSet
@@ -62,7 +62,7 @@ Partial Public Class Form1
         ComboBox6.DataSource = Ds.Tables(0)
         ComboBox6.DisplayMember = "sname"
 
-        ConNorthWind.Close()
+        conn.Close()
     End Sub
 
     ''' <summary>
@@ -72,11 +72,9 @@ Partial Public Class Form1
     Private Sub ComboBox6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox6.SelectedIndexChanged
         Dim Adp As OleDbDataAdapter
         Dim Ds As DataSet
-        Dim sel As String
 
-        Dim ConNorthWind As OleDbConnection = New OleDbConnection(Conns)
-        sel = "SELECT student_Cases.id AS [رقم الهوية], student_Cases.sname AS [اسم الطالب], student_Cases.Grade AS الصف, student_Cases.tclass AS الفصل, student_Cases.Mobile AS [جوال ولي الامر], student_Cases.Cases AS الحالة, student_Cases.sdate AS [تاريخ الحالة], student_Cases.message AS [الرسالة] FROM student_Cases WHERE (((sname)='" + ComboBox4.Text + "') AND ((Grade)='" + ComboBox5.Text + "') AND ((tclass)='" + ComboBox6.Text + "'));"
-        Adp = New OleDbDataAdapter("SELECT student_Cases.id AS [رقم الهوية], student_Cases.sname AS [اسم الطالب], student_Cases.Grade AS الصف, student_Cases.tclass AS الفصل, student_Cases.Mobile AS [جوال ولي الامر], student_Cases.Cases AS الحالة, student_Cases.sdate AS [تاريخ الحالة], student_Cases.message AS [الرسالة] FROM student_Cases WHERE (((sname)=?) AND ((Grade)=?) AND ((tclass)=?));", ConNorthWind)
+        Dim conn As OleDbConnection = New OleDbConnection(Conns)
+        Adp = New OleDbDataAdapter("SELECT student_Cases.id AS [رقم الهوية], student_Cases.sname AS [اسم الطالب], student_Cases.Grade AS الصف, student_Cases.tclass AS الفصل, student_Cases.Mobile AS [جوال ولي الامر], student_Cases.Cases AS الحالة, student_Cases.sdate AS [تاريخ الحالة], student_Cases.message AS [الرسالة] FROM student_Cases WHERE (((sname)=?) AND ((Grade)=?) AND ((tclass)=?));", conn)
         ' The values go in the order of the ? marks (sname, Grade, tclass), which is ComboBox6,
         ' then ComboBox4, then ComboBox5.
         Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox6.Text)
@@ -86,7 +84,7 @@ Partial Public Class Form1
         Adp.Fill(Ds)
         student_casesDataGridView.DataSource = Ds.Tables(0)
         student_casesDataGridView.AutoResizeColumns()
-        ConNorthWind.Close()
+        conn.Close()
     End Sub
 
     ''' <summary>
@@ -96,7 +94,6 @@ Partial Public Class Form1
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         Dim Adp As OleDbDataAdapter
         Dim Ds As DataSet
-        Dim sel As String
 
 
         Select Case TabControl1.SelectedIndex
@@ -141,15 +138,15 @@ Partial Public Class Form1
                 TabControl3.SelectedIndex = 0
 
             Case 1
-                Dim ConNorthWind7 As OleDbConnection = New OleDbConnection(Conns)
+                Dim conn As OleDbConnection = New OleDbConnection(Conns)
 
-                Adp = New OleDbDataAdapter("SELECT DISTINCT Grade FROM classtabel;", ConNorthWind7)
+                Adp = New OleDbDataAdapter("SELECT DISTINCT Grade FROM classtabel;", conn)
                 Ds = New DataSet
                 Adp.Fill(Ds)
                 ComboBox4.DataSource = Ds.Tables(0)
                 ComboBox4.DisplayMember = "Grade"
 
-                Adp = New OleDbDataAdapter("SELECT iClass FROM classtabel WHERE Grade =?;", ConNorthWind7)
+                Adp = New OleDbDataAdapter("SELECT iClass FROM classtabel WHERE Grade =?;", conn)
                 Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox4.Text)
                 Ds = New DataSet
                 Adp.Fill(Ds)
@@ -157,7 +154,7 @@ Partial Public Class Form1
                 ComboBox5.DisplayMember = "iClass"
 
 
-                Adp = New OleDbDataAdapter("SELECT sname FROM student WHERE (((student.Grade)=?) AND ((student.class)=?));", ConNorthWind7)
+                Adp = New OleDbDataAdapter("SELECT sname FROM student WHERE (((student.Grade)=?) AND ((student.class)=?));", conn)
                 Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox4.Text)
                 Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox5.Text)
                 Ds = New DataSet
@@ -165,10 +162,9 @@ Partial Public Class Form1
                 ComboBox6.DataSource = Ds.Tables(0)
                 ComboBox6.DisplayMember = "sname"
 
-                sel = "SELECT student_Cases.id AS [رقم الهوية], student_Cases.sname AS [اسم الطالب], student_Cases.Grade AS الصف, student_Cases.tclass AS الفصل, student_Cases.Mobile AS [جوال ولي الامر], student_Cases.Cases AS الحالة, student_Cases.sdate AS [تاريخ الحالة], student_Cases.message AS [الرسالة] FROM student_Cases WHERE (((sname)='" + ComboBox4.Text + "') AND ((Grade)='" + ComboBox5.Text + "') AND ((tclass)='" + ComboBox6.Text + "'));"
                 ' Same query and parameter order as the student-change handler, run once so the
                 ' grid is filled as soon as the tab opens.
-                Adp = New OleDbDataAdapter("SELECT student_Cases.id AS [رقم الهوية], student_Cases.sname AS [اسم الطالب], student_Cases.Grade AS الصف, student_Cases.tclass AS الفصل, student_Cases.Mobile AS [جوال ولي الامر], student_Cases.Cases AS الحالة, student_Cases.sdate AS [تاريخ الحالة], student_Cases.message AS [الرسالة] FROM student_Cases WHERE (((sname)=?) AND ((Grade)=?) AND ((tclass)=?));", ConNorthWind7)
+                Adp = New OleDbDataAdapter("SELECT student_Cases.id AS [رقم الهوية], student_Cases.sname AS [اسم الطالب], student_Cases.Grade AS الصف, student_Cases.tclass AS الفصل, student_Cases.Mobile AS [جوال ولي الامر], student_Cases.Cases AS الحالة, student_Cases.sdate AS [تاريخ الحالة], student_Cases.message AS [الرسالة] FROM student_Cases WHERE (((sname)=?) AND ((Grade)=?) AND ((tclass)=?));", conn)
                 Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox6.Text)
                 Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox4.Text)
                 Adp.SelectCommand.Parameters.AddWithValue("?", ComboBox5.Text)
@@ -188,7 +184,7 @@ Partial Public Class Form1
                 student_casesDataGridView.Columns(6).ReadOnly = True
                 student_casesDataGridView.Columns(7).ReadOnly = True
 
-                ConNorthWind7.Close()
+                conn.Close()
 
             Case 2
                 Dim conn As OleDbConnection = New OleDbConnection(Conns)
@@ -285,53 +281,49 @@ Partial Public Class Form1
         ' Stays disabled while messages go out, so a second click cannot start another batch
         ' halfway through.
         Button7.Enabled = False
-        Dim strPostUrl As String
-        Dim cmd As OleDbCommand
+        Dim reply As String
         Dim Ds As DataSet
-        Dim Number As Integer
-        Dim ct As Integer
+        Dim lastRow As Integer
+        Dim sent As Integer
 
         If ComboBox10.SelectedIndex = 1 Then
 
-            cmd = New OleDbCommand
-            Dim strSQLUpdate As String
-            strSQLUpdate = ""
-            Dim ConNorthWind As OleDbConnection = New OleDbConnection(Conns)
-            ConNorthWind.Open()
-            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter("SELECT Mobile FROM student;", ConNorthWind)
+            Dim conn As OleDbConnection = New OleDbConnection(Conns)
+            conn.Open()
+            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter("SELECT Mobile FROM student;", conn)
             Ds = New DataSet
             Adp.Fill(Ds)
-            ConNorthWind.Close()
+            conn.Close()
 
 
             ' An empty table gives -1, so the loop is skipped and the summary reports zero sent
             ' and zero unsent.
-            Number = Ds.Tables(0).Rows.Count - 1
-            ct = 0
-            For i = 0 To Number
+            lastRow = Ds.Tables(0).Rows.Count - 1
+            sent = 0
+            For i = 0 To lastRow
                 ' A NULL mobile becomes an empty string, which VB treats as equal to Nothing, so
                 ' such rows are skipped without a send attempt.
                 If Not Ds.Tables(0).Rows(i)(0).ToString = Nothing Then
-                    strPostUrl = SendMessage(UserName, Password, txtMessage.Text, TxtSender.Text, Ds.Tables(0).Rows(i)(0).ToString)
+                    reply = SendMessage(UserName, Password, txtMessage.Text, TxtSender.Text, Ds.Tables(0).Rows(i)(0).ToString)
 
                     ' Only the reply "100" counts as sent; any other reply is shown right away,
                     ' one box per failed number.
-                    If strPostUrl = "100" Then
-                        ct += 1
+                    If reply = "100" Then
+                        sent += 1
 
                     Else
-                        ShowResult(strPostUrl)
+                        ShowResult(reply)
                     End If
                 End If
             Next
             ' Unsent is the row count minus the successes, so skipped blank numbers count as
             ' unsent. Example: 10 rows, 2 blank, 7 replies of "100" gives 7 sent and 3 unsent.
-            MsgBox("تم ارسال " + CStr(ct) + " رسالة" + vbLf + "لم يتم ارسال " + CStr(Number + 1 - ct) + "رسالة")
+            MsgBox("تم ارسال " + CStr(sent) + " رسالة" + vbLf + "لم يتم ارسال " + CStr(lastRow + 1 - sent) + "رسالة")
         Else
             ' In single mode the text of txtNumbers is passed unchanged, so what it may hold is
             ' left to SendMessage.
-            strPostUrl = SendMessage(UserName, Password, txtMessage.Text, TxtSender.Text, txtNumbers.Text)
-            ShowResult(strPostUrl)
+            reply = SendMessage(UserName, Password, txtMessage.Text, TxtSender.Text, txtNumbers.Text)
+            ShowResult(reply)
         End If
 
         Button7.Enabled = True
@@ -339,9 +331,9 @@ Partial Public Class Form1
 
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        ' f records the pending action for the save button: 1 edit, 2 add, 0 none. Delete is
+        ' pendingAction tells the save button what to do: 1 edit, 2 add, 0 none. Delete is
         ' disabled while an action is pending.
-        f = 1
+        pendingAction = 1
         Button12.Enabled = False
         Button8.Enabled = False
         Button9.Enabled = False
@@ -352,7 +344,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
-        f = 2
+        pendingAction = 2
         Button12.Enabled = False
         Button8.Enabled = False
         Button9.Enabled = False
@@ -379,7 +371,7 @@ Partial Public Class Form1
         ComboBox7.DropDownStyle = ComboBoxStyle.DropDownList
         TextBox1.Enabled = False
 
-        f = 0
+        pendingAction = 0
         Button12.Enabled = True
         Dim conn As OleDbConnection = New OleDbConnection(Conns)
         Adp = New OleDbDataAdapter("SELECT def , Case, messages FROM Cases;", conn)
@@ -394,14 +386,13 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
-        If f = 1 Then
+        If pendingAction = 1 Then
             Dim cmd As OleDbCommand
             Dim Ds As DataSet
             Dim Adp As OleDbDataAdapter
             Dim conn As OleDbConnection
             Dim sql As String
 
-            cmd = New OleDbCommand
             conn = New OleDbConnection(Conns)
             conn.Open()
             ' The values are added as Case, messages, def to match the ? order. def comes from the
@@ -425,14 +416,12 @@ Partial Public Class Form1
             TextBox1.DataBindings.Add("Text", Ds.Tables(0), "messages", True, DataSourceUpdateMode.OnPropertyChanged)
             conn.Close()
 
-        ElseIf f = 2 Then
+        ElseIf pendingAction = 2 Then
             Dim cmd As OleDbCommand
             Dim Ds As DataSet
             Dim Adp As OleDbDataAdapter
             Dim conn As OleDbConnection
             Dim sql As String
-            cmd = New OleDbCommand
-            conn = New OleDbConnection(Conns)
             conn = New OleDbConnection(Conns)
             conn.Open()
             ' def is not supplied here; the reload afterwards brings the new row's def into Tag,
@@ -454,8 +443,8 @@ Partial Public Class Form1
             TextBox1.DataBindings.Add("Text", Ds.Tables(0), "messages", True, DataSourceUpdateMode.OnPropertyChanged)
             conn.Close()
         End If
-        ' Every path, including an f that is neither 1 nor 2, returns the controls to browse mode.
-        f = 0
+        ' Every path, including a pendingAction that is neither 1 nor 2, returns the controls to browse mode.
+        pendingAction = 0
         Button8.Enabled = True
         Button9.Enabled = True
         Button10.Enabled = False
@@ -477,7 +466,6 @@ Partial Public Class Form1
                 Dim Adp As OleDbDataAdapter
                 Dim conn As OleDbConnection
                 Dim sql As String
-                cmd = New OleDbCommand
                 conn = New OleDbConnection(Conns)
                 conn.Open()
                 sql = "DELETE FROM [Cases] WHERE def=? ;"
@@ -508,12 +496,10 @@ Partial Public Class Form1
 
 
     Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
-        Dim cmd As OleDbCommand
         Dim Ds As DataSet
         Dim Adp As OleDbDataAdapter
         Dim conn As OleDbConnection
 
-        cmd = New OleDbCommand
         conn = New OleDbConnection(Conns)
         conn.Open()
         ' Same first-row rule as the SMS tab: the table must hold a row, and columns 1 to 3 are
@@ -557,7 +543,6 @@ Partial Public Class Form1
         Dim conn As OleDbConnection
         Dim sql As String
 
-        cmd = New OleDbCommand
         conn = New OleDbConnection(Conns)
         conn.Open()
         sql = "UPDATE Settings_Messages SET [User Name]=?, [Password]=?, sender =? WHERE def=?;"
