@@ -191,25 +191,19 @@ Partial Public Class Form1
         Dim myconn As OleDbConnection
         myconn = New OleDbConnection
         Dim cmd As OleDbCommand
-        cmd = New OleDbCommand
 
         myconn.ConnectionString = conns
         myconn.Open()
 
-        Dim Add, Adds As String
-
         ' With CheckBox1 checked, new rows are appended to the old ones, and nothing here prevents
         ' the same student or class from being added again.
-        Add = "Delete from student"
-
-        Adds = "Delete from  classtabel"
 
         'قم بتنظيف الجداول ما لم يختار المستخدم إبقاء السجلات القديمة
         If CheckBox1.Checked = False Then
-            cmd = New OleDbCommand(Add, myconn)
+            cmd = New OleDbCommand("Delete from student", myconn)
             cmd.ExecuteNonQuery()
 
-            cmd = New OleDbCommand(Adds, myconn)
+            cmd = New OleDbCommand("Delete from  classtabel", myconn)
             cmd.ExecuteNonQuery()
         End If
 
@@ -223,29 +217,27 @@ Partial Public Class Form1
 
         Dim s As Integer
         Dim StuID, StuName, StuGrade, StuClass, Mobile As String
-        Dim StudentMatch As Boolean
+        Dim gradeFound As Boolean
         Dim sCGid As Integer
-        Dim ss As Integer
+        Dim gradeIndex As Integer
 
-        Dim sCMs As Boolean
-        Dim sCMyes As Boolean
-        Dim mgs As String
+        Dim allMatched As Boolean
+        Dim missingCodes As String
 
-        Dim ifound As Boolean
+        Dim isNew As Boolean
         ' These are parallel arrays: GradesCount(k) is the numeric code found in column 4 and
         ' GradesName(k) is the grade name stored for it. Both have 46 slots, so a new entry means
         ' enlarging both arrays together.
         Dim GradesCount(45) As Integer
         Dim GradesName(45) As String
-        Dim sTotalClasses(130) As String
+        Dim savedClasses(130) As String
         Dim n As Integer
 
         'defien classes
-        sCMs = True
-        sCMyes = False
-        mgs = ""
+        allMatched = True
+        missingCodes = ""
         n = 0
-        ifound = False
+        isNew = False
 
         GradesCount(0) = 125
         GradesName(0) = "الأول الابتدائي"
@@ -377,67 +369,64 @@ Partial Public Class Form1
         ' row i, so the last data row gets its own grade and class before the loop ends.
         Do
 
-            StudentMatch = False
+            gradeFound = False
 
             'البحث عن الفصل
             For s = 0 To GradesName.Length - 1
 
 
                 If GradesCount(s) = Val(worksheet.Cells(i, 4).Value) Then
-                    StudentMatch = True
-                    ss = s
+                    gradeFound = True
+                    gradeIndex = s
                     Exit For
                 End If
 
             Next
 
             'فشل البحث
-            If StudentMatch = False Then
+            If gradeFound = False Then
                 ' One dialog appears for each unmatched row, not once per code. The row is still
-                ' inserted, using the grade index ss from the previous matched row, or 0 if no row
+                ' inserted, using gradeIndex from the previous matched row, or 0 if no row
                 ' has matched yet.
                 MsgBox(Val(worksheet.Cells(i, 4).Value) & " : بيانات الفصول ناقصة نأمل التواصل معنا لحل المشكلة")
 
-                sCMs = False
+                allMatched = False
 
                 ' Codes are collected with a leading dash, so codes 999 and 777 give "-999-777".
                 ' Repeated codes are kept.
-                mgs = mgs & "-" & Val(worksheet.Cells(i, 4).Value)
-
-                'Incomplete classes 
-                sCMyes = True
+                missingCodes = missingCodes & "-" & Val(worksheet.Cells(i, 4).Value)
 
             End If
 
             'حفظ الفصل
-            If (sClass <> GradesName(ss) Or sGrade <> worksheet.Cells(i, 3).Value) Then
+            If (sGrade <> GradesName(gradeIndex) Or sClass <> worksheet.Cells(i, 3).Value) Then
 
-                ifound = True
+                isNew = True
 
                 'إدخال الفصل
                 'In simple case
                 For sCGid = 0 To n
 
-                    If sTotalClasses(sCGid) = (GradesName(ss) & "-" & worksheet.Cells(i, 3).Value) Then
+                    If savedClasses(sCGid) = (GradesName(gradeIndex) & "-" & worksheet.Cells(i, 3).Value) Then
 
-                        ifound = False
+                        isNew = False
                         sCGid = n
 
                     End If
 
                 Next
 
-                If ifound = True Then
-                    sClass = GradesName(ss)
-                    sGrade = CStr(worksheet.Cells(i, 3).Value)
+                If isNew = True Then
+                    sGrade = GradesName(gradeIndex)
+                    sClass = CStr(worksheet.Cells(i, 3).Value)
 
                     Dim qq As String
 
                     qq = "INSERT INTO classtabel (iClass, Grade) VALUES (?, ?); "
 
-                    ' sTotalClasses has 131 slots (0 to 130), so a 132nd distinct class throws an
+                    ' savedClasses has 131 slots (0 to 130), so a 132nd distinct class throws an
                     ' index-out-of-range exception.
-                    sTotalClasses(n) = sClass & "-" & sGrade
+                    savedClasses(n) = sGrade & "-" & sClass
 
                     n = n + 1
 
@@ -445,13 +434,13 @@ Partial Public Class Form1
                     ' iClass receives the sheet's column 3 value and Grade receives the looked-up
                     ' grade name. ComboBox1_SelectedIndexChanged filters Grade by the chosen name
                     ' and lists iClass, so the two values must stay in this order.
-                    cmd.Parameters.AddWithValue("@iClass", If(sGrade, ""))
-                    cmd.Parameters.AddWithValue("@Grade", If(sClass, ""))
+                    cmd.Parameters.AddWithValue("@iClass", If(sClass, ""))
+                    cmd.Parameters.AddWithValue("@Grade", If(sGrade, ""))
 
                     cmd.ExecuteNonQuery()
 
 
-                    ifound = False
+                    isNew = False
 
 
                 End If
@@ -465,7 +454,7 @@ Partial Public Class Form1
             ' is id. Data starts at row 5.
             StuID = worksheet.Cells(i, 6).Value
             StuName = worksheet.Cells(i, 5).Value
-            StuGrade = GradesName(ss)
+            StuGrade = GradesName(gradeIndex)
             StuClass = worksheet.Cells(i, 3).Value
             Mobile = worksheet.Cells(i, 2).Value
 
@@ -494,7 +483,7 @@ Partial Public Class Form1
         ' inserts rows 5, 6 and 7, and row 8 is added here.
         StuID = worksheet.Cells(i, 6).Value
         StuName = worksheet.Cells(i, 5).Value
-        StuGrade = GradesName(ss)
+        StuGrade = GradesName(gradeIndex)
         StuClass = worksheet.Cells(i, 3).Value
         Mobile = worksheet.Cells(i, 2).Value
 
@@ -523,11 +512,11 @@ Partial Public Class Form1
         myconn.Close()
 
         ' Form3 is shown only when some code had no match, and it receives the collected codes.
-        If sCMs = False Then
+        If allMatched = False Then
 
             Me.Hide()
             Form3.Show()
-            Form3.TextBox3.Text = mgs & "   بيانات الفصول ناقصة"
+            Form3.TextBox3.Text = missingCodes & "   بيانات الفصول ناقصة"
 
 
         End If
@@ -543,16 +532,11 @@ Partial Public Class Form1
             Dim myconn As OleDbConnection
             myconn = New OleDbConnection
             Dim cmd As OleDbCommand
-            cmd = New OleDbCommand
 
             myconn.ConnectionString = conns
             myconn.Open()
 
-            Dim Add As String
-
-            Add = "Delete from student_Cases"
-
-            cmd = New OleDbCommand(Add, myconn)
+            cmd = New OleDbCommand("Delete from student_Cases", myconn)
             cmd.ExecuteNonQuery()
 
             myconn.Close()
