@@ -3,11 +3,11 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Public s_name As String
-    Public p As Integer
+    Public currentPage As Integer
     Public Records(4) As Integer
     Public Students(4) As String
     Public School As String
-    Public pagenumber As Integer
+    Public lastPage As Integer
     Public reportnumber As Integer
 
     Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
@@ -283,7 +283,7 @@ Partial Public Class Form1
         Dim page As Integer = 0
 
         ' Names are split into pages of 27: for 60 rows, pages 0, 1 and 2 hold 27, 27 and 6 names,
-        ' and pagenumber ends as 2, the last page index rather than a page count.
+        ' and lastPage ends as 2, the last page index rather than a page count.
         For nmbb2 = 0 To dss.Tables(0).Rows.Count - 1
             If (nmbb2 Mod 27) = 0 And nmbb2 > 0 Then
                 page = page + 1
@@ -308,13 +308,13 @@ Partial Public Class Form1
             s_name = "ه"
         End If
         reportnumber = 0
-        pagenumber = page
+        lastPage = page
         School = ds2.Tables(0).Rows(0)(2).ToString()
         Administration = ds2.Tables(0).Rows(0)(1).ToString()
         Grade = ComboBox1.Text + " " + ComboBox2.Text
         ' These fields are set before ShowDialog because the preview renders the document during
         ' that call.
-        p = 0
+        currentPage = 0
         PrintDocument1.DefaultPageSettings.Landscape = True
         PrintPreviewDialog1.ShowDialog()
         cmn.Close()

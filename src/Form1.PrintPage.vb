@@ -4,12 +4,12 @@ Partial Public Class Form1
     Dim count As Integer
 
     ''' <summary>
-    ''' Called once per printed page. The shared field p is the index of the page being drawn and
-    ''' pagenumber is the index of the last page, so both are zero-based.
+    ''' Called once per printed page. The shared field currentPage is the index of the page being
+    ''' drawn and lastPage is the index of the last page, so both are zero-based.
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         ' Every Case redraws the full header on each page before drawing the rows that belong to
-        ' page p.
+        ' page currentPage.
         Select Case reportnumber
             Case 2
                 ''''''''''''''''''' absence messages report
@@ -86,7 +86,7 @@ Partial Public Class Form1
 
                 ' -------------- set the records of the current page -----------------------
 
-                If p = 0 And pagenumber >= 0 Then
+                If currentPage = 0 And lastPage >= 0 Then
                     temp = "م" + vbLf
                     ' tata is the number of table rows on this page, including the header row. For
                     ' example, Records(0) = 12 gives 13 rows.
@@ -110,7 +110,7 @@ Partial Public Class Form1
 
                 End If
 
-                If p = 1 And pagenumber >= 1 Then
+                If currentPage = 1 And lastPage >= 1 Then
                     temp = "م" + vbLf
                     tata = Records(1) + 1
                     ' This page's numbering starts from the count left by page 0.
@@ -126,7 +126,7 @@ Partial Public Class Form1
 
                 End If
 
-                If p = 2 And pagenumber >= 2 Then
+                If currentPage = 2 And lastPage >= 2 Then
                     temp = "م" + vbLf
                     tata = Records(2) + 1
                     For i1 As Integer = count + 1 To count + tata - 1
@@ -141,7 +141,7 @@ Partial Public Class Form1
 
                 End If
 
-                If p = 3 And pagenumber >= 3 Then
+                If currentPage = 3 And lastPage >= 3 Then
                     temp = "م" + vbLf
                     tata = Records(3) + 1
                     For i1 As Integer = count + 1 To count + tata - 1
@@ -155,7 +155,7 @@ Partial Public Class Form1
 
                 End If
 
-                If p = 4 And pagenumber >= 4 Then
+                If currentPage = 4 And lastPage >= 4 Then
                     temp = "م" + vbLf
                     tata = Records(4) + 1
                     For i1 As Integer = count + 1 To count + tata - 1
@@ -276,7 +276,7 @@ Partial Public Class Form1
 
                 ' -------------- set the records of the current page -----------------------
 
-                If p = 0 And pagenumber >= 0 Then
+                If currentPage = 0 And lastPage >= 0 Then
 
                     temp1 = "م" + vbLf
 
@@ -295,7 +295,7 @@ Partial Public Class Form1
 
                 End If
 
-                If p = 1 And pagenumber >= 1 Then
+                If currentPage = 1 And lastPage >= 1 Then
                     temp1 = "م" + vbLf
                     tata1 = Records(1) + 1
 
@@ -312,7 +312,7 @@ Partial Public Class Form1
 
                 End If
 
-                If p = 2 And pagenumber >= 2 Then
+                If currentPage = 2 And lastPage >= 2 Then
                     temp1 = "م" + vbLf
                     tata1 = Records(2) + 1
                     For j1 As Integer = count + 1 To count + tata1 - 1
@@ -327,7 +327,7 @@ Partial Public Class Form1
                     s5 = "جوال ولي الامر" + vbLf + Mobile(2)
                 End If
 
-                If p = 3 And pagenumber >= 3 Then
+                If currentPage = 3 And lastPage >= 3 Then
                     temp1 = "م" + vbLf
                     tata1 = Records(3) + 1
 
@@ -344,7 +344,7 @@ Partial Public Class Form1
                     s5 = "جوال ولي الامر" + vbLf + Mobile(3)
                 End If
 
-                If p = 4 And pagenumber >= 4 Then
+                If currentPage = 4 And lastPage >= 4 Then
                     temp1 = "م" + vbLf
                     tata1 = Records(4) + 1
 
@@ -463,7 +463,7 @@ Partial Public Class Form1
 
                 ' -------------- set the records of the current page -----------------------
 
-                If p = 0 And pagenumber >= 0 Then
+                If currentPage = 0 And lastPage >= 0 Then
 
                     temp2 = "م" + vbLf
 
@@ -483,7 +483,7 @@ Partial Public Class Form1
 
                 End If
 
-                If p = 1 And pagenumber >= 1 Then
+                If currentPage = 1 And lastPage >= 1 Then
 
                     tata2 = Records(1) + 1
 
@@ -502,7 +502,7 @@ Partial Public Class Form1
 
                 End If
 
-                If p = 2 And pagenumber >= 2 Then
+                If currentPage = 2 And lastPage >= 2 Then
 
                     tata2 = Records(2) + 1
 
@@ -517,7 +517,7 @@ Partial Public Class Form1
                     count = count + tata2 - 1
                 End If
 
-                If p = 3 And pagenumber >= 3 Then
+                If currentPage = 3 And lastPage >= 3 Then
 
                     tata2 = Records(3) + 1
 
@@ -535,7 +535,7 @@ Partial Public Class Form1
 
                 End If
 
-                If p = 4 And pagenumber >= 4 Then
+                If currentPage = 4 And lastPage >= 4 Then
 
                     tata2 = Records(4) + 1
 
@@ -618,13 +618,13 @@ Partial Public Class Form1
 
         End Select
 
-        ' p is only incremented here and never reset in this handler, so it has to be set back to
-        ' 0 before printing starts again.
-        p = p + 1
+        ' currentPage is only incremented here and never reset in this handler, so it has to be set
+        ' back to 0 before printing starts again.
+        currentPage = currentPage + 1
 
-        ' HasMorePages defaults to false on each call, so printing stops on the first page where p
-        ' passes pagenumber. With pagenumber = 1, pages 0 and 1 print and then printing stops.
-        If pagenumber >= p Then
+        ' HasMorePages defaults to false on each call, so printing stops on the first page where
+        ' currentPage passes lastPage. With lastPage = 1, pages 0 and 1 print and then printing stops.
+        If lastPage >= currentPage Then
             e.HasMorePages = True
         End If
 

@@ -13,7 +13,7 @@ Partial Public Class Form1
 
 
     Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
-        p = 0
+        currentPage = 0
         If PrintDialog1.Document Is PrintDocument1 Then
             If PrintDialog1.ShowDialog() <> DialogResult.OK Then e.Cancel = True
         Else
@@ -68,11 +68,11 @@ Partial Public Class Form1
             s_name = "ه"
         End If
         reportnumber = 2
-        pagenumber = page
+        lastPage = page
         School = dss.Tables(0).Rows(0)(2).ToString
         Administration = dss.Tables(0).Rows(0)(1).ToString
         titel = "تقرير عن حالة  الطالب" & s_name & ": " & ComboBox6.Text
-        p = 0
+        currentPage = 0
         Me.PrintDocument1.DefaultPageSettings.Landscape = False
         Me.PrintPreviewDialog1.ShowDialog()
 
@@ -128,10 +128,10 @@ Partial Public Class Form1
             s_name = "ه"
         End If
         reportnumber = 1
-        pagenumber = page
+        lastPage = page
         School = dss.Tables(0).Rows(0)(2).ToString
         Administration = dss.Tables(0).Rows(0)(1).ToString
-        p = 0
+        currentPage = 0
         Me.PrintDocument1.DefaultPageSettings.Landscape = False
         Me.PrintPreviewDialog1.ShowDialog()
 
