@@ -47,7 +47,7 @@ Public Class Form2
     End Sub
 
     Private Sub TextBox2_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Button1.PerformClick()
         End If
     End Sub
