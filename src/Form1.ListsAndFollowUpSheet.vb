@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public s_name As String
+    Public genderSuffix As String
     Public currentPage As Integer
     Public Records(4) As Integer
     Public Students(4) As String
@@ -267,7 +267,7 @@ Partial Public Class Form1
         dss = New DataSet()
         dar.Fill(dss)
 
-        Dim nmbb2 As Integer
+        Dim row As Integer
         ' Students and Records must already be allocated; only slots 0 to 4 are cleared here,
         ' which covers up to 135 names at 27 per page.
         Students(0) = ""
@@ -284,8 +284,8 @@ Partial Public Class Form1
 
         ' Names are split into pages of 27: for 60 rows, pages 0, 1 and 2 hold 27, 27 and 6 names,
         ' and lastPage ends as 2, the last page index rather than a page count.
-        For nmbb2 = 0 To dss.Tables(0).Rows.Count - 1
-            If (nmbb2 Mod 27) = 0 And nmbb2 > 0 Then
+        For row = 0 To dss.Tables(0).Rows.Count - 1
+            If (row Mod 27) = 0 And row > 0 Then
                 page = page + 1
                 ' The row that opens a new page is the first one counted on it, so the count
                 ' starts at 1 rather than 0.
@@ -294,18 +294,17 @@ Partial Public Class Form1
                 Records(page) = Records(page) + 1
             End If
             ' Each page is one string with a line feed after every name.
-            Students(page) = Students(page) + dss.Tables(0).Rows(nmbb2)(0).ToString() + Chr(10)
-        Next nmbb2
+            Students(page) = Students(page) + dss.Tables(0).Rows(row)(0).ToString() + Chr(10)
+        Next row
         Dim da2 As OleDbDataAdapter = New OleDbDataAdapter("SELECT def , Administration , school , gender  FROM school_data;", cmn)
         Dim ds2 As DataSet = New DataSet()
         da2.Fill(ds2)
         ' Only the first row of school_data is read, so the table must hold at least one row.
-        s_name = ds2.Tables(0).Rows(0)(3).ToString()
-        ' The boys' value gives an empty s_name; any other gender value gives the letter ه.
+        ' The boys' value gives an empty genderSuffix; any other gender value gives the letter ه.
         If (ds2.Tables(0).Rows(0)(3).ToString()) = "بنين" Then
-            s_name = ""
+            genderSuffix = ""
         Else
-            s_name = "ه"
+            genderSuffix = "ه"
         End If
         reportnumber = 0
         lastPage = page

@@ -287,7 +287,7 @@ Partial Public Class Form1
                     For j1 As Integer = 1 To count
                         temp1 = temp1 & (j1).ToString & vbLf
                     Next
-                    s1 = "اســـم الطــالــب" + s_name + vbLf + Students(0)
+                    s1 = "اســـم الطــالــب" + genderSuffix + vbLf + Students(0)
                     s2 = ("") + "رقــم الهــوية" + vbLf + (id_num(0))
                     s3 = ("") + "الصف" + vbLf + (Grade1(0))
                     s4 = ("") + "الفصل" + vbLf + (Classroom(0))
@@ -304,7 +304,7 @@ Partial Public Class Form1
                     Next
                     count = count + tata1 - 1
 
-                    s1 = "اســـم الطــالــب" + s_name + vbLf + Students(1)
+                    s1 = "اســـم الطــالــب" + genderSuffix + vbLf + Students(1)
                     s2 = ("") + "رقــم الهــوية" + vbLf + (id_num(1))
                     s3 = ("") + "الصف" + vbLf + (Grade1(1))
                     s4 = ("") + "الفصل" + vbLf + (Classroom(1))
@@ -320,7 +320,7 @@ Partial Public Class Form1
                     Next
                     count = count + tata1 - 1
 
-                    s1 = "اســـم الطــالــب" + s_name + vbLf + Students(2)
+                    s1 = "اســـم الطــالــب" + genderSuffix + vbLf + Students(2)
                     s2 = ("") + "رقــم الهــوية" + vbLf + (id_num(2))
                     s3 = ("") + "الصف" + vbLf + (Grade1(2))
                     s4 = ("") + "الفصل" + vbLf + (Classroom(2))
@@ -337,7 +337,7 @@ Partial Public Class Form1
 
                     count = count + tata1 - 1
 
-                    s1 = "اســـم الطــالــب" + s_name + vbLf + Students(3)
+                    s1 = "اســـم الطــالــب" + genderSuffix + vbLf + Students(3)
                     s2 = ("") + "رقــم الهــوية" + vbLf + (id_num(3))
                     s3 = ("") + "الصف" + vbLf + (Grade1(3))
                     s4 = ("") + "الفصل" + vbLf + (Classroom(3))
@@ -354,7 +354,7 @@ Partial Public Class Form1
 
                     count = count + tata1 - 1
 
-                    s1 = "اســـم الطــالــب" + s_name + vbLf + Students(4)
+                    s1 = "اســـم الطــالــب" + genderSuffix + vbLf + Students(4)
                     s2 = ("") + "رقــم الهــوية" + vbLf + (id_num(4))
                     s3 = ("") + "الصف" + vbLf + (Grade1(4))
                     s4 = ("") + "الفصل" + vbLf + (Classroom(4))
@@ -446,9 +446,9 @@ Partial Public Class Form1
                 strDate2 = "الصف: " + Grade
                 e.Graphics.DrawString(strDate2, newFont6, frontBrush2, New RectangleF((strTop2), (strHeight2 + 25), (strWidth2 / 3), rowHeight2 * 4), StringF2)
 
-                ' An empty s_name selects the first heading and any other value selects the
-                ' second. s_name is also appended to the column headings below.
-                If s_name = "" Then
+                ' An empty genderSuffix selects the first heading and any other value selects the
+                ' second. genderSuffix is also appended to the column headings below.
+                If genderSuffix = "" Then
                     strDate2 = "كشف متابعة غياب الطلاب "
                 Else
                     strDate2 = "كشف متابعة غياب الطالبات "
@@ -477,9 +477,9 @@ Partial Public Class Form1
                         temp2 = temp2 & (i2).ToString & vbLf
                     Next
 
-                    strDate2 = "اسم الطالب" + s_name + vbLf
+                    strDate2 = "اسم الطالب" + genderSuffix + vbLf
                     strDate2 += Students(0)
-                    strDate2 += ("توقيــــع المعلــــم") + s_name
+                    strDate2 += ("توقيــــع المعلــــم") + genderSuffix
 
                 End If
 
@@ -487,9 +487,9 @@ Partial Public Class Form1
 
                     tata2 = Records(1) + 1
 
-                    strDate2 = "اسم الطالب" + s_name + vbLf
+                    strDate2 = "اسم الطالب" + genderSuffix + vbLf
                     strDate2 += Students(1)
-                    strDate2 += ("توقيــــع المعلــــم") + s_name
+                    strDate2 += ("توقيــــع المعلــــم") + genderSuffix
 
                     temp2 = "م" + vbLf
 
@@ -506,9 +506,9 @@ Partial Public Class Form1
 
                     tata2 = Records(2) + 1
 
-                    strDate2 = "اسم الطالب" + s_name + vbLf
+                    strDate2 = "اسم الطالب" + genderSuffix + vbLf
                     strDate2 += Students(2)
-                    strDate2 += ("توقيــــع المعلــــم") + s_name
+                    strDate2 += ("توقيــــع المعلــــم") + genderSuffix
 
                     temp2 = "م" + vbLf
                     For j As Integer = count + 1 To (count + tata2 - 1)
@@ -521,9 +521,9 @@ Partial Public Class Form1
 
                     tata2 = Records(3) + 1
 
-                    strDate2 = "اسم الطالب" + s_name + vbLf
+                    strDate2 = "اسم الطالب" + genderSuffix + vbLf
                     strDate2 += Students(3)
-                    strDate2 += ("توقيــــع المعلــــم") + s_name
+                    strDate2 += ("توقيــــع المعلــــم") + genderSuffix
 
                     temp2 = "م" + vbLf
 
@@ -539,9 +539,9 @@ Partial Public Class Form1
 
                     tata2 = Records(4) + 1
 
-                    strDate2 = "اسم الطالب" + s_name + vbLf
+                    strDate2 = "اسم الطالب" + genderSuffix + vbLf
                     strDate2 += Students(4)
-                    strDate2 += ("توقيــــع المعلــــم") + s_name
+                    strDate2 += ("توقيــــع المعلــــم") + genderSuffix
 
                     temp2 = "م" + vbLf
 

@@ -61,17 +61,16 @@ Partial Public Class Form1
         da = New OleDbDataAdapter("SELECT def , Administration , school , gender  FROM school_data;", Cn)
         dss = New DataSet
         da.Fill(dss)
-        s_name = dss.Tables(0).Rows(0)(3).ToString
         If dss.Tables(0).Rows(0)(3).ToString = "بنين" Then
-            s_name = ""
+            genderSuffix = ""
         Else
-            s_name = "ه"
+            genderSuffix = "ه"
         End If
         reportnumber = 2
         lastPage = page
         School = dss.Tables(0).Rows(0)(2).ToString
         Administration = dss.Tables(0).Rows(0)(1).ToString
-        titel = "تقرير عن حالة  الطالب" & s_name & ": " & ComboBox6.Text
+        titel = "تقرير عن حالة  الطالب" & genderSuffix & ": " & ComboBox6.Text
         currentPage = 0
         Me.PrintDocument1.DefaultPageSettings.Landscape = False
         Me.PrintPreviewDialog1.ShowDialog()
@@ -119,13 +118,12 @@ Partial Public Class Form1
         da = New OleDbDataAdapter("SELECT def , Administration , school , gender  FROM school_data;", Cn)
         dss = New DataSet
         da.Fill(dss)
-        s_name = dss.Tables(0).Rows(0)(3).ToString
         If dss.Tables(0).Rows(0)(3).ToString = "بنين" Then
-            s_name = ""
+            genderSuffix = ""
             titel = "بيان ب" & ComboBox9.Text & " الطلاب بتاريخ " & DateTimePicker2.Text
         Else
             titel = "بيان ب" & ComboBox9.Text & " الطالبات بتاريخ " & DateTimePicker2.Text
-            s_name = "ه"
+            genderSuffix = "ه"
         End If
         reportnumber = 1
         lastPage = page

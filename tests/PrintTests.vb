@@ -47,7 +47,7 @@ Public Class PrintReports
         App.Form1.Button21.PerformClick()
         AssertHeader(1)
         Assert.That(App.Form1.PrintDocument1.DefaultPageSettings.Landscape)
-        Assert.That(App.Form1.s_name, [Is].EqualTo("ه"))
+        Assert.That(App.Form1.genderSuffix, [Is].EqualTo("ه"))
         Dim sheet As Bitmap = Dialogs.Previews.Single()
         Assert.That(sheet.Width, [Is].GreaterThan(sheet.Height))
         Assert.That(Enumerable.Range(828, sheet.Width - 828).Any(Function(x) Enumerable.Range(0, sheet.Height).Any(Function(y) sheet.GetPixel(x, y).GetBrightness() < 0.5F)))
