@@ -147,7 +147,7 @@ Partial Public Class Form1
                     ' space-separated word of column 2 and (2) the whole value, so "Ali Hassan"
                     ' gives "Ali" and "Ali Hassan". Text already substituted can be hit by a later
                     ' placeholder if it contains "(3)" to "(6)".
-                    message = Replace(template, "(1)", Split(studentName, " ", 2).First.ToString)
+                    message = Replace(template, "(1)", Split(studentName, " ", 2).First)
                     message = Replace(message, "(2)", studentName)
                     message = Replace(message, "(3)", studentId)
                     message = Replace(message, "(4)", tgrade)
@@ -470,7 +470,6 @@ Partial Public Class Form1
     ''' gateway could not be reached.
     ''' </summary>
     Private Sub GetBalance(ByVal username As String, ByVal password As String)
-        Dim Times As Integer = 0
         Try
             Dim Request As HttpWebRequest = Net.HttpWebRequest.Create(My.Settings.SmsGateway & "getbalance.php")
 
@@ -533,7 +532,6 @@ Partial Public Class Form1
                 Dim cmd As OleDbCommand
                 Dim con As OleDbConnection
                 Dim sql As String
-                cmd = New OleDbCommand()
                 con = New OleDbConnection(conns)
                 con.Open()
 

@@ -153,7 +153,7 @@ Partial Public Class Form1
         Button26.Enabled = False
         Button27.Enabled = True
         Dim Query As String
-        Dim Cmd As New OleDbCommand()
+        Dim Cmd As OleDbCommand
         Dim DsView As DataSet
         Dim adapter As OleDbDataAdapter
         Dim Cn As New OleDbConnection(conns)
