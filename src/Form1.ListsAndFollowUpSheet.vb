@@ -60,7 +60,7 @@ Partial Public Class Form1
             Dim respReader As System.IO.StreamReader = New System.IO.StreamReader(request.GetResponse().GetResponseStream())
             respStr = respReader.ReadToEnd()
             respReader.Close()
-            ' Only an exact match with "v" and the version counts as current; any other reply, including extra
+            ' Only "v" & version exactly counts as current; any other reply, including extra
             ' whitespace or an error page, offers the download.
             If respStr = "v" & version Then
                 MsgBox("لا يوجد تحديثات جديدة حاليا ", MsgBoxStyle.OkOnly, Nothing)

@@ -443,7 +443,7 @@ Partial Public Class Form1
             TextBox1.DataBindings.Add("Text", Ds.Tables(0), "messages", True, DataSourceUpdateMode.OnPropertyChanged)
             conn.Close()
         End If
-        ' Every path, including a pendingAction that is neither 1 nor 2, returns the controls to browse mode.
+        ' Every path, even a pendingAction other than 1 or 2, returns the controls to browse mode.
         pendingAction = 0
         Button8.Enabled = True
         Button9.Enabled = True
